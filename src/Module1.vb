@@ -13,6 +13,24 @@ Module Module1
     Public Const DefLeft As Integer = 2
     Public Const DefTop As Integer = 3
     ''' <summary>
+    ''' Exit directions and data1 category of a block laid from the palette.
+    ''' </summary>
+    Public Enum EN_TZ_YES_TYPE
+        EN_YES_RIGHT = DefRight
+        EN_YES_DOWN = DefBottom
+        EN_YES_LEFT = DefLeft
+        EN_YES_UP = DefTop
+    End Enum
+    Public Enum EN_TZ_NO_TYPE
+        EN_NO_RIGHT = DefRight
+        EN_NO_DOWN = DefBottom
+        EN_NO_LEFT = DefLeft
+        EN_NO_UP = DefTop
+    End Enum
+    Public Enum EN_TZ_DATA1_TYPE
+        EN_CATEGORY_NORMAL = 0
+    End Enum
+    ''' <summary>
     ''' Block type codes stored in iType.
     ''' </summary>
     Public Const DefNone As Integer = 0

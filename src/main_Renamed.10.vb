@@ -5,7 +5,6 @@ Partial Public Class main_Renamed
 
     Public Delegate Sub DataDelegate(ByVal sdata As String)
 
-    Private Declare Auto Function searchComName Lib "search_devicemanager.dll" Alias "searchComName" (ByRef comName As String) As Integer
     Private Sub AnalogDataShow(ByVal sdata As String)
         Dim sVal, sDispVal As String
         Dim i(8) As String

@@ -1,0 +1,63 @@
+' Drives the program's forms the way a user does, on a thread of their own.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Module Ui
+    ''' <summary>Runs body on a new STA thread, as a Windows Forms program runs, and rethrows what failed.</summary>
+    Sub Run(ByVal body As Action)
+        Dim failure As Exception = Nothing
+        Dim t As New Thread(Sub()
+                                Try
+                                    body()
+                                Catch ex As Exception
+                                    failure = ex
+                                End Try
+                            End Sub)
+        t.SetApartmentState(ApartmentState.STA)
+        t.Start()
+        t.Join()
+        If failure IsNot Nothing Then Throw New Exception(failure.ToString())
+    End Sub
+
+    ''' <summary>The .ini that ini_open reads and ini_save writes.</summary>
+    Function IniPath() As String
+        Return main_Renamed.GetSettingPath() & "\" & pblock.My.MyProject.Application.Info.AssemblyName & ".ini"
+    End Function
+
+    ''' <summary>Writes the .ini fields in ini_save's order.</summary>
+    Sub WriteIni(ByVal ParamArray fields() As String)
+        Directory.CreateDirectory(main_Renamed.GetSettingPath())
+        File.WriteAllText(IniPath(), """" & String.Join(""",""", fields) & """" & vbCrLf)
+    End Sub
+
+    ''' <summary>Opens the main window as the program's start does: its default instance, with the USB driver's key present.</summary>
+    Function StartMain() As main_Renamed
+        Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SYSTEM\CurrentControlSet\Enum\FTDIBUS").Close()
+        Dim f As main_Renamed = pblock.My.MyProject.Forms.main_Renamed
+        f.Show()
+        Pump(300)
+        Return f
+    End Function
+
+    Sub Pump(ByVal ms As Integer)
+        Dim sw As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
+        While sw.ElapsedMilliseconds < ms
+            Application.DoEvents()
+            Thread.Sleep(5)
+        End While
+    End Sub
+
+    ''' <summary>Acts on the next form of type T once it is shown, from inside its modal loop.</summary>
+    Sub WhenShown(Of T As Form)(ByVal act As Action(Of T))
+        Dim tm As New Windows.Forms.Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub()
+                                For Each f As Form In Application.OpenForms
+                                    If TypeOf f Is T AndAlso f.Visible Then
+                                        tm.Stop()
+                                        act(CType(f, T))
+                                        Exit For
+                                    End If
+                                Next
+                            End Sub
+        tm.Start()
+    End Sub
+End Module
