@@ -48,12 +48,25 @@ Module Ui
 
     ''' <summary>Acts on the next form of type T once it is shown, from inside its modal loop.</summary>
     Sub WhenShown(Of T As Form)(ByVal act As Action(Of T))
+        WhenOpen(Function(f) TypeOf f Is T, Sub(f) act(CType(f, T)))
+    End Sub
+
+    ''' <summary>Answers the next message box with result, handing its text to seen.</summary>
+    Sub AnswerBox(ByVal result As DialogResult, Optional ByVal seen As Action(Of String) = Nothing)
+        WhenOpen(Function(f) f.GetType().Name = "MessageBoxForm",
+                 Sub(f)
+                     If seen IsNot Nothing Then seen(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                     f.DialogResult = result
+                 End Sub)
+    End Sub
+
+    Private Sub WhenOpen(ByVal match As Func(Of Form, Boolean), ByVal act As Action(Of Form))
         Dim tm As New Windows.Forms.Timer With {.Interval = 50}
         AddHandler tm.Tick, Sub()
                                 For Each f As Form In Application.OpenForms
-                                    If TypeOf f Is T AndAlso f.Visible Then
+                                    If match(f) AndAlso f.Visible Then
                                         tm.Stop()
-                                        act(CType(f, T))
+                                        act(f)
                                         Exit For
                                     End If
                                 Next
