@@ -120,7 +120,7 @@ Partial Class dipsw
         '
         Me._CheckCompare_3.BackColor = System.Drawing.SystemColors.Control
         Me._CheckCompare_3.Cursor = System.Windows.Forms.Cursors.Default
-        Me._CheckCompare_3.ForeColor = System.Drawing.SystemColors.Control
+        Me._CheckCompare_3.ForeColor = System.Drawing.SystemColors.ControlText
         resources.ApplyResources(Me._CheckCompare_3, "_CheckCompare_3")
         Me._CheckCompare_3.Name = "_CheckCompare_3"
         Me._CheckCompare_3.UseVisualStyleBackColor = False
