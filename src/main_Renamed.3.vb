@@ -163,12 +163,11 @@ Partial Public Class main_Renamed
                 bSimulator = New Bitmap(My.Application.Info.DirectoryPath & "/picture/simulator.png")
                 ButtonSimulator.Image = bSimulator
 
-                ' Buttons(5) is not set for this type, so it stays as the previous activation left
-                ' it.
                 Buttons(11).Visible = False
                 Buttons(13).Visible = False
                 Buttons(14).Visible = False
                 Buttons(7).Visible = True
+                Buttons(5).Visible = True
             Case "1" 'Block_Commander, Programing, Racer-A1LineTracer, other.
                 DefBlockSizeX = 64
                 DefBlockSizeY = 64

@@ -339,6 +339,7 @@ Partial Public Class main_Renamed
         Dim my As Integer
         Dim mx As Integer
 
+        TitleShow()
         For my = 0 To 19
             For mx = 0 To 19
                 block_change(e.Graphics, mx, my, iType(mx, my), iYes(mx, my), NoTargets(mx, my), iData1(mx, my), iData2(mx, my), iSel(mx, my) <> 0)
@@ -404,6 +405,12 @@ Partial Public Class main_Renamed
             MouseButtonsRight = GetTickCount()
             fMouseButtonsRight = False
         End If
+    End Sub
+
+    Private Sub Picture2_Invalidated(ByVal sender As Object, ByVal e As System.Windows.Forms.InvalidateEventArgs) Handles Picture2.Invalidated
+        ' Mono's Refresh invalidates only the form's own children, so the grid inside Picture2 is
+        ' invalidated here to be redrawn with it.
+        Picture1.Invalidate()
     End Sub
 
     Private Sub VScroll1_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles VScroll1.Scroll
