@@ -438,7 +438,7 @@ Partial Public Class main_Renamed
 
         Dim psi As New ProcessStartInfo
         psi.FileName = "block_simulator_racer.exe"
-        psi.Arguments = (GetSettingPath() & "\" & sFILE)
+        psi.Arguments = ("""" & GetSettingPath() & "\" & sFILE & """")
 
         ' Settings are saved before the simulator starts.
         ini_save()
