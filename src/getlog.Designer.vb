@@ -26,7 +26,7 @@ Partial Class getlog
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(getlog))
         Me.CommandCancel = New System.Windows.Forms.Button
         Me.TextBox_Info = New System.Windows.Forms.TextBox
-        Me.SerialPort1 = New System.IO.Ports.SerialPort(Me.components)
+        Me.SerialPort1 = New ReceivingSerialPort(Me.components)
         Me.CommonDialog1Save = New System.Windows.Forms.SaveFileDialog
         Me.SuspendLayout()
         '
@@ -77,6 +77,6 @@ Partial Class getlog
     End Sub
     Friend WithEvents CommandCancel As System.Windows.Forms.Button
     Friend WithEvents TextBox_Info As System.Windows.Forms.TextBox
-    Friend WithEvents SerialPort1 As System.IO.Ports.SerialPort
+    Friend WithEvents SerialPort1 As ReceivingSerialPort
     Friend WithEvents CommonDialog1Save As System.Windows.Forms.SaveFileDialog
 End Class

@@ -40,7 +40,7 @@ Partial Class main_Renamed
         Me.ToolStripStatusLabel1 = New System.Windows.Forms.ToolStripStatusLabel
         Me.ToolStripProgressBar1 = New System.Windows.Forms.ToolStripProgressBar
         Me.ToolStripStatusLabel2 = New System.Windows.Forms.ToolStripStatusLabel
-        Me.SerialPort1 = New System.IO.Ports.SerialPort(Me.components)
+        Me.SerialPort1 = New ReceivingSerialPort(Me.components)
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
         Me.ComboBoxType = New System.Windows.Forms.ComboBox
         Me.GroupBox_Line = New System.Windows.Forms.GroupBox

@@ -219,7 +219,7 @@ Partial Public Class main_Renamed
     ''' SerialPort raises DataReceived on a worker thread. Any handler that touches controls must
     ''' marshal back with Invoke or BeginInvoke.
     ''' </summary>
-    Public WithEvents SerialPort1 As System.IO.Ports.SerialPort
+    Public WithEvents SerialPort1 As ReceivingSerialPort
     ''' <summary>
     ''' A Windows Forms Timer ticks on the UI thread, so a slow Tick handler blocks the window.
     ''' </summary>

@@ -25,7 +25,7 @@ Partial Class transfer
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(transfer))
         Me.CommandCancel = New System.Windows.Forms.Button()
-        Me.SerialPort1 = New System.IO.Ports.SerialPort(Me.components)
+        Me.SerialPort1 = New ReceivingSerialPort(Me.components)
         Me.ProgressBar_Transfer = New System.Windows.Forms.ProgressBar()
         Me.TextBox_Info = New System.Windows.Forms.TextBox()
         Me.SuspendLayout()
@@ -79,7 +79,7 @@ Partial Class transfer
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents SerialPort1 As System.IO.Ports.SerialPort
+    Friend WithEvents SerialPort1 As ReceivingSerialPort
     Friend WithEvents ProgressBar_Transfer As System.Windows.Forms.ProgressBar
     Friend WithEvents TextBox_Info As System.Windows.Forms.TextBox
     Friend WithEvents CommandCancel As System.Windows.Forms.Button
