@@ -292,6 +292,8 @@ Partial Public Class main_Renamed
 
 
         getlog.ShowDialog()
+        ' Mono raises Shown only once on a dialog that closed itself in Shown, so each use gets a new one.
+        getlog.Dispose()
         iMiconWrite = 0
     End Sub
 

@@ -354,6 +354,8 @@ Partial Public Class main_Renamed
             SerialPort1.Close()
         End If
         transfer.ShowDialog()
+        ' Mono raises Shown only once on a dialog that closed itself in Shown, so each use gets a new one.
+        transfer.Dispose()
         iMiconWrite = 0
         ButtonTransfer.Enabled = True
     End Sub
