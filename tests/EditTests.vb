@@ -1,4 +1,3 @@
-Imports System.Reflection
 
 ' The main window's editing and file jobs, driven through the mouse, key and menu events a user raises.
 Public Class EditTests

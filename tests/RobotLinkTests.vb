@@ -1,4 +1,3 @@
-Imports pblock.My.Resources
 
 ''' <summary>
 ''' The robot stand-in (stubs/robot) on COM{n} in the folder where the program runs: socat's pty pair,
@@ -104,12 +103,12 @@ Public Class LiveSensorTests
                        File.WriteAllText(robot.StateFile, "sensors 0 0 0 0 60 70 80 90" & vbLf & "battery 4.2")
                        seen(1) = WaitStatus(f, "4.2V")
                    End Using
-                   seen(2) = WaitStatus(f, Resources.String_Voltage)
+                   seen(2) = WaitStatus(f, pblock.My.Resources.String_Voltage)
                    f.Close()
                End Sub)
-        Assert.Equal(Resources.String85 & "4.8V " & Resources.String88 & "bit7=100% bit6=45% bit5=7% bit4=0% bit3=12% bit2=30% bit1=99% bit0=5% ", seen(0))
-        Assert.Equal(Resources.String85 & "4.2V bit7=0% bit6=0% bit5=0% bit4=0% bit3=60% bit2=70% bit1=80% bit0=90% ", seen(1))
-        Assert.Equal(Resources.String_Voltage, seen(2))
+        Assert.Equal(pblock.My.Resources.String85 & "4.8V " & pblock.My.Resources.String88 & "bit7=100% bit6=45% bit5=7% bit4=0% bit3=12% bit2=30% bit1=99% bit0=5% ", seen(0))
+        Assert.Equal(pblock.My.Resources.String85 & "4.2V bit7=0% bit6=0% bit5=0% bit4=0% bit3=60% bit2=70% bit1=80% bit0=90% ", seen(1))
+        Assert.Equal(pblock.My.Resources.String_Voltage, seen(2))
     End Sub
 End Class
 
@@ -133,8 +132,8 @@ Public Class ComPortTests
                        f.Close()
                    End Using
                End Sub)
-        Assert.Equal(Resources.String85 & "4.1V ", seen(0))
-        Assert.Equal(Resources.String85 & "4.6V " & Resources.String88, seen(1))
+        Assert.Equal(pblock.My.Resources.String85 & "4.1V ", seen(0))
+        Assert.Equal(pblock.My.Resources.String85 & "4.6V " & pblock.My.Resources.String88, seen(1))
     End Sub
 End Class
 
@@ -164,8 +163,8 @@ Public Class TransferTests
                        f.Close()
                    End Using
                End Sub)
-        Assert.Contains(Resources.String6, checkText)
-        Assert.Contains(Resources.String9, checkText)
+        Assert.Contains(pblock.My.Resources.String6, checkText)
+        Assert.Contains(pblock.My.Resources.String9, checkText)
         Assert.Equal(100, progress)
         ' 114 packets of 32 bytes: the settings header, 400 blocks of 9 bytes, 16 bytes of padding.
         Dim expected(114 * 32 - 1) As Byte
