@@ -13,12 +13,12 @@ Public Class DialogTests
                        Dim act As Action(Of T) = acts(i)
                        Ui.WhenShown(Of T)(Sub(d)
                                               ' Under a bare Xvfb no window manager activates the dialog, as a desktop does when it opens.
-                                              Raise(d, "OnActivated", EventArgs.Empty)
+                                              Ui.Raise(d, "OnActivated", EventArgs.Empty)
                                               act(d)
                                           End Sub)
                        Dim at As New Drawing.Point(DefArrowSizeX + (2 + i) * (DefBlockSizeX + DefArrowSizeX) + 32, DefArrowSizeY + 2 * (DefBlockSizeY + DefArrowSizeY) + 32)
-                       Raise(f.Picture1, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, at.X, at.Y, 0))
-                       Raise(f.Picture1, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, at.X, at.Y, 0))
+                       Ui.Raise(f.Picture1, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, at.X, at.Y, 0))
+                       Ui.Raise(f.Picture1, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, at.X, at.Y, 0))
                    Next
                    For i As Integer = 0 To blocks.Length - 1
                        cells(i) = {iType(2 + i, 2), iYes(2 + i, 2), NoTargets(2 + i, 2), iData1(2 + i, 2), iData2(2 + i, 2)}
@@ -28,11 +28,6 @@ Public Class DialogTests
                End Sub)
         Return cells
     End Function
-
-    ''' <summary>Raises a control's event as the user's mouse or keys would, through its protected On... method.</summary>
-    Private Shared Sub Raise(ByVal c As Control, ByVal name As String, ByVal e As EventArgs)
-        c.GetType().GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
-    End Sub
 
     <Fact>
     Sub StartSetsDirectionOnOkAndCancelKeepsTheCell()
@@ -88,8 +83,8 @@ Public Class DialogTests
         Dim cells = Edit(Of sensor)("1", {({5, 0, 1, 0, 0})},
             Sub(d)
                 Assert.True(d._CheckMask_7.Visible)
-                Raise(d._CheckMask_7, "OnClick", EventArgs.Empty)
-                Raise(d._CheckCompare_0, "OnClick", EventArgs.Empty)
+                Ui.Raise(d._CheckMask_7, "OnClick", EventArgs.Empty)
+                Ui.Raise(d._CheckCompare_0, "OnClick", EventArgs.Empty)
                 d.ComboYes.SelectedIndex = 1
                 d.CommandOk.PerformClick()
             End Sub)
@@ -102,7 +97,7 @@ Public Class DialogTests
             Sub(d)
                 d.TextBox_PWM_L.Text = "-30"
                 d.CheckBox1.Checked = True
-                Raise(d.Button_PWM_R_UP, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+                Ui.Raise(d.Button_PWM_R_UP, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
                 d.CommandOk.PerformClick()
             End Sub)
         Assert.Equal({6, 0, 0, -29, 2}, cells(0))
@@ -112,7 +107,7 @@ Public Class DialogTests
     Sub TimerSetSetsTime()
         Dim cells = Edit(Of timerset)("0", {({7, 0, 0, 0, 0})},
             Sub(d)
-                Raise(d.HScroll1, "OnScroll", New ScrollEventArgs(ScrollEventType.ThumbPosition, 50))
+                Ui.Raise(d.HScroll1, "OnScroll", New ScrollEventArgs(ScrollEventType.ThumbPosition, 50))
                 d.CommandOk.PerformClick()
             End Sub)
         Assert.Equal({7, 0, 0, 50, 0}, cells(0))
@@ -122,7 +117,7 @@ Public Class DialogTests
     Sub TimerCheckSetsTimeComparisonAndExits()
         Dim cells = Edit(Of timercheck)("0", {({8, 0, 1, 0, 0})},
             Sub(d)
-                Raise(d.HScroll1, "OnScroll", New ScrollEventArgs(ScrollEventType.ThumbPosition, 120))
+                Ui.Raise(d.HScroll1, "OnScroll", New ScrollEventArgs(ScrollEventType.ThumbPosition, 120))
                 d.ComboCompare.SelectedIndex = 3
                 d.ComboYes.SelectedIndex = 2
                 d.ComboNo.SelectedIndex = 3
@@ -135,7 +130,7 @@ Public Class DialogTests
     Sub TimerSleepSetsTimeAndDirection()
         Dim cells = Edit(Of timersleep)("0", {({9, 0, 0, 0, 0})},
             Sub(d)
-                Raise(d.HScroll1, "OnScroll", New ScrollEventArgs(ScrollEventType.ThumbPosition, 25))
+                Ui.Raise(d.HScroll1, "OnScroll", New ScrollEventArgs(ScrollEventType.ThumbPosition, 25))
                 d.ComboYes.SelectedIndex = 1
                 d.CommandOk.PerformClick()
             End Sub)
@@ -167,7 +162,7 @@ Public Class DialogTests
     Sub DipSwitchSetsSwitches()
         Dim cells = Edit(Of dipsw)("0", {({12, 0, 1, 0, 0})},
             Sub(d)
-                Raise(d._CheckCompare_2, "OnClick", EventArgs.Empty)
+                Ui.Raise(d._CheckCompare_2, "OnClick", EventArgs.Empty)
                 d.ComboNo.SelectedIndex = 3
                 d.CommandOk.PerformClick()
             End Sub)
@@ -182,7 +177,7 @@ Public Class DialogTests
                 d.CommandOk.PerformClick()
             End Sub,
             Sub(d)
-                Raise(d.Button_Servo_DOWN, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
+                Ui.Raise(d.Button_Servo_DOWN, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
                 d.CommandOk.PerformClick()
             End Sub)
         Assert.Equal({13, 0, 0, 45, 0}, cells(0))
@@ -193,8 +188,8 @@ Public Class DialogTests
     Sub LedSetsLeds()
         Dim cells = Edit(Of LedEditForm)("0", {({14, 0, 1, 0, 0})},
             Sub(d)
-                Raise(d._CheckLed_1, "OnClick", EventArgs.Empty)
-                Raise(d._CheckLed_3, "OnClick", EventArgs.Empty)
+                Ui.Raise(d._CheckLed_1, "OnClick", EventArgs.Empty)
+                Ui.Raise(d._CheckLed_3, "OnClick", EventArgs.Empty)
                 d.CommandOk.PerformClick()
             End Sub)
         Assert.Equal({14, 0, 1, 10, 0}, cells(0))
@@ -220,7 +215,7 @@ Public Class DialogTests
         Ui.Run(Sub()
                    Dim f As main_Renamed = Ui.StartMain()
                    Ui.WhenShown(Of version)(Sub(d)
-                Raise(d, "OnActivated", EventArgs.Empty)
+                Ui.Raise(d, "OnActivated", EventArgs.Empty)
                 title = d.Text
                 shown = d.LabelApplication.Text
                 d.Button1.PerformClick()

@@ -9,19 +9,13 @@ Public Class EditTests
         Return Ui.StartMain()
     End Function
 
-    ''' <summary>Calls c's protected On... method, as the control does when the user acts.</summary>
-    Private Shared Sub Raise(ByVal c As Control, ByVal name As String, ByVal e As EventArgs)
-        c.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, New Type() {e.GetType()}, Nothing).Invoke(c, New Object() {e})
-        Ui.Pump(10)
-    End Sub
-
     ''' <summary>Raises a mouse event (Down, Move, Up, Wheel) on c at (x, y) in c's own coordinates.</summary>
     Private Shared Sub Mouse(ByVal c As Control, ByVal what As String, ByVal b As MouseButtons, ByVal x As Integer, ByVal y As Integer, Optional ByVal delta As Integer = 0)
-        Raise(c, "OnMouse" & what, New MouseEventArgs(b, 1, x, y, delta))
+        Ui.Raise(c, "OnMouse" & what, New MouseEventArgs(b, 1, x, y, delta))
     End Sub
 
     Private Shared Sub Key(ByVal f As Form, ByVal k As Keys)
-        Raise(f, "OnKeyDown", New KeyEventArgs(k))
+        Ui.Raise(f, "OnKeyDown", New KeyEventArgs(k))
     End Sub
 
     ''' <summary>Holds mouse buttons and the Ctrl key down as Mono's X11 driver records them for Control.MouseButtons and ModifierKeys.</summary>
@@ -69,26 +63,6 @@ Public Class EditTests
         Click(f, cx, cy)
         b.PerformClick()
         Ui.Pump(10)
-    End Sub
-
-    ''' <summary>Answers the next file dialog as a user does: types the file name and presses Open or Save.</summary>
-    Private Shared Sub AnswerFile(ByVal path As String)
-        Dim tm As New Windows.Forms.Timer With {.Interval = 50}
-        AddHandler tm.Tick, Sub()
-                                For Each d As Form In Application.OpenForms
-                                    If d.GetType().FullName = "System.Windows.Forms.CommonDialog+DialogForm" AndAlso d.Visible Then
-                                        tm.Stop()
-                                        For Each c As Control In d.Controls
-                                            If TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then c.Text = path
-                                        Next
-                                        For Each c As Control In d.Controls
-                                            If c.Text = "Open" OrElse c.Text = "Save" Then CType(c, Button).PerformClick()
-                                        Next
-                                        Exit For
-                                    End If
-                                Next
-                            End Sub
-        tm.Start()
     End Sub
 
     ''' <summary>Type/yes/no of each cell (x, y) given, then the selected cells.</summary>
@@ -259,17 +233,17 @@ Public Class EditTests
                    start = f.Text
                    Lay(f, f.Button5, 2, 3)
                    edited = f.Text
-                   AnswerFile(prog)
+                   Ui.AnswerFile(prog)
                    f.mnu_save.PerformClick()
                    saved = f.Text
                    Lay(f, f.Button1, 4, 4)
                    Ui.AnswerBox(DialogResult.No, Sub(s) newAsked = s)
                    f.mnu_new.PerformClick()
-                   AnswerFile(prog)
+                   Ui.AnswerFile(prog)
                    f.mnu_open.PerformClick()
                    reopened = f.Text & " " & Cells(2, 3, 4, 4)
                    Ui.AnswerBox(DialogResult.OK, Sub(s) refused = s)
-                   AnswerFile(newer)
+                   Ui.AnswerFile(newer)
                    f.mnu_open.PerformClick()
                    refused &= " " & f.Text & " " & Cells(2, 3, 3, 3)
                    Lay(f, f.Button1, 4, 4)
@@ -332,14 +306,14 @@ Public Class EditTests
                    Dim f As main_Renamed = Start()
                    Dim overW As Integer = f.Picture1.Width - f.Picture2.Width
                    f.HScroll1.Value = 500
-                   Raise(f.HScroll1, "OnScroll", New ScrollEventArgs(ScrollEventType.ThumbTrack, 500))
+                   Ui.Raise(f.HScroll1, "OnScroll", New ScrollEventArgs(ScrollEventType.ThumbTrack, 500))
                    bar = f.Picture1.Left : expBar = CInt(-overW * 500 / 1000)
-                   Raise(f.Picture1, "OnMouseEnter", EventArgs.Empty)
+                   Ui.Raise(f.Picture1, "OnMouseEnter", EventArgs.Empty)
                    Mouse(f.Picture1, "Wheel", MouseButtons.None, Cell(3), Cell(2), -120)
                    wheel = f.Picture1.Top : expWheel = CInt(-(f.Picture1.Height - f.Picture2.Height) * 24 / 1000)
                    Key(f, Keys.Space)
                    Mouse(f.Picture1, "Wheel", MouseButtons.None, Cell(3), Cell(2), -120)
-                   Raise(f, "OnKeyUp", New KeyEventArgs(Keys.Space))
+                   Ui.Raise(f, "OnKeyUp", New KeyEventArgs(Keys.Space))
                    sideways = f.Picture1.Left : expSideways = CInt(-overW * 524 / 1000)
                    Mouse(f.Picture1, "Move", MouseButtons.None, Cell(8), Cell(2))
                    status = f.ToolStripStatusLabel1.Text

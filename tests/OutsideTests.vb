@@ -16,21 +16,6 @@ Public Class OutsideTests
         Return If(File.Exists(log), File.ReadAllText(log), "")
     End Function
 
-    ''' <summary>Prints from the print dialog once it is shown (on Mono a form of type DialogForm) with its OK button.</summary>
-    Private Shared Sub AnswerPrintDialog()
-        Dim tm As New Windows.Forms.Timer With {.Interval = 50}
-        AddHandler tm.Tick, Sub()
-                                For Each d As Form In Application.OpenForms
-                                    If d.GetType().Name = "DialogForm" AndAlso d.Visible Then
-                                        tm.Stop()
-                                        CType(d.AcceptButton, Button).PerformClick()
-                                        Exit For
-                                    End If
-                                Next
-                            End Sub
-        tm.Start()
-    End Sub
-
     <Fact>
     Sub FirmwareWriteHandsTheFirmwareAndPortToTheWriter()
         Dim closing As String = Nothing
@@ -108,7 +93,7 @@ Public Class OutsideTests
         Ui.Run(Sub()
                    Dim before As Date = Date.Now
                    Dim f As main_Renamed = Ui.StartMain()
-                   AnswerPrintDialog()
+                   Ui.AnswerFile()
                    f.mnu_print.PerformClick()
                    ' cups-pdf writes the job into ~/PDF; it is done once the file ends with %%EOF.
                    Dim sw As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()

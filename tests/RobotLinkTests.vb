@@ -70,24 +70,6 @@ Module RobotUi
             Array.Clear(a, 0, a.Length)
         Next
     End Sub
-
-    ''' <summary>Answers the next file dialog (Mono's own form) by typing name and pressing its Save button.</summary>
-    Sub SaveAs(ByVal name As String)
-        Dim tm As New Windows.Forms.Timer With {.Interval = 50}
-        AddHandler tm.Tick, Sub()
-                                For Each f As Form In Application.OpenForms
-                                    If f.Visible AndAlso f.GetType().Name = "DialogForm" Then
-                                        tm.Stop()
-                                        For Each c As Control In f.Controls
-                                            If TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then c.Text = name
-                                        Next
-                                        f.AcceptButton.PerformClick()
-                                        Exit For
-                                    End If
-                                Next
-                            End Sub
-        tm.Start()
-    End Sub
 End Module
 
 Public Class LiveSensorTests
@@ -212,7 +194,7 @@ Public Class GetLogTests
                    Ui.WriteIni("COM1", "30", "30", "0", "0", "1", "1.50", "2.00", "0", "512")
                    Using robot As New Robot(3, "log 10100101" & vbLf & "log 00001111")
                        Dim f As main_Renamed = Ui.StartMain()
-                       SaveAs(csv)
+                       Ui.AnswerFile(csv)
                        f.mnu_logGet.PerformClick()
                        File.WriteAllText(robot.StateFile, "")
                        Ui.AnswerBox(DialogResult.OK, Sub(t) noLog = t)

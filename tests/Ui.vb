@@ -60,7 +60,25 @@ Module Ui
                  End Sub)
     End Sub
 
-    Private Sub WhenOpen(ByVal match As Func(Of Form, Boolean), ByVal act As Action(Of Form))
+    ''' <summary>Answers the next file or print dialog (on Mono a form of type DialogForm) as a user does: types name, if any, into its file name box and presses its OK button.</summary>
+    Sub AnswerFile(Optional ByVal name As String = Nothing)
+        WhenOpen(Function(f) f.GetType().Name = "DialogForm",
+                 Sub(f)
+                     For Each c As Control In f.Controls
+                         If name IsNot Nothing AndAlso TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then c.Text = name
+                     Next
+                     CType(f.AcceptButton, Button).PerformClick()
+                 End Sub)
+    End Sub
+
+    ''' <summary>Calls c's protected On... method, as the control does when the user acts.</summary>
+    Sub Raise(ByVal c As Control, ByVal name As String, ByVal e As EventArgs)
+        c.GetType().GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, New Type() {e.GetType()}, Nothing).Invoke(c, New Object() {e})
+        Pump(10)
+    End Sub
+
+    ''' <summary>Acts on the next visible form that match picks, from inside its modal loop.</summary>
+    Sub WhenOpen(ByVal match As Func(Of Form, Boolean), ByVal act As Action(Of Form))
         Dim tm As New Windows.Forms.Timer With {.Interval = 50}
         AddHandler tm.Tick, Sub()
                                 For Each f As Form In Application.OpenForms
