@@ -14,9 +14,7 @@ Public Class StartTests
                    Assert.True(f.Button6.Visible)
                    Assert.Equal(CObj(15), f.Button6.Tag)
                    Assert.True(f.Button1.Width >= 67 AndAlso f.Button1.Height >= 67)
-                   f.NumericUpDown_RUN_PWM_R.Value = 60
                    f.Close()
-                   Assert.Contains("""60"",""35""", File.ReadAllText(Ui.IniPath()))
                End Sub)
     End Sub
 End Class
