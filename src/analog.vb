@@ -125,9 +125,9 @@ Public Class analog
         ' This mask clears only bits 29..25 and leaves bit 24, which belongs to the any/all
         ' choice.
         iSubData1 = iSubData1 And &HC1FFFFFF
-        ' Steps of 4 keep Value / 2 even, so the shift never sets bit 24. Example: 60 / 2 = 30,
-        ' and 30 << 24 = &H1E000000.
-        iSubData1 = iSubData1 Or ((NumericUpDown_Analog7.Value / 2) << 24)
+        ' Steps of 4 keep Value / 2 even; the mask drops bit 24 from a typed value whose half is
+        ' odd. Example: 60 / 2 = 30, and 30 << 24 = &H1E000000.
+        iSubData1 = iSubData1 Or (((NumericUpDown_Analog7.Value / 2) << 24) And &H3E000000)
         Picture1.Invalidate()
     End Sub
     Private Sub NumericUpDown_Analog6_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown_Analog6.ValueChanged
@@ -317,31 +317,32 @@ Public Class analog
 
         ' This mask drops bit 24 (the any/all flag), so the result is already twice the stored
         ' half-value's upper part. Example: a field of 25 (bit 24 set) gives 24 and shows as 48.
-        If ((iSubData1 And &H3E000000) >> 24) >= 50 Then
+        ' A half-value above 50 is out of range; 50 itself is a threshold of 100.
+        If ((iSubData1 And &H3E000000) >> 24) > 50 Then
             ' Clears bits 31..25, which removes the compare mode of input 7 as well as its
             ' threshold. Bit 24 is kept.
             iSubData1 = iSubData1 And &H1FFFFFF
         End If
-        If ((iSubData1 And &H3F0000) >> 16) >= 50 Then
-            ' A half-value of 50 or more clears the whole byte of this input, mode bits included.
+        If ((iSubData1 And &H3F0000) >> 16) > 50 Then
+            ' A half-value above 50 clears the whole byte of this input, mode bits included.
             iSubData1 = iSubData1 And &HFF00FFFF
         End If
-        If ((iSubData1 And &H3F00) >> 8) >= 50 Then
+        If ((iSubData1 And &H3F00) >> 8) > 50 Then
             iSubData1 = iSubData1 And &HFFFF00FF
         End If
-        If ((iSubData1 And &H3F) >= 50) Then
+        If ((iSubData1 And &H3F) > 50) Then
             iSubData1 = iSubData1 And &HFFFFFF00
         End If
-        If ((iSubData2 And &H3F000000) >> 24) >= 50 Then
+        If ((iSubData2 And &H3F000000) >> 24) > 50 Then
             iSubData2 = iSubData2 And &HFFFFFF
         End If
-        If ((iSubData2 And &H3F0000) >> 16) >= 50 Then
+        If ((iSubData2 And &H3F0000) >> 16) > 50 Then
             iSubData2 = iSubData2 And &HFF00FFFF
         End If
-        If ((iSubData2 And &H3F00) >> 8) >= 50 Then
+        If ((iSubData2 And &H3F00) >> 8) > 50 Then
             iSubData2 = iSubData2 And &HFFFF00FF
         End If
-        If ((iSubData2 And &H3F) >= 50) Then
+        If ((iSubData2 And &H3F) > 50) Then
             iSubData2 = iSubData2 And &HFFFFFF00
         End If
         ' The result is always a multiple of 4 here, so the ValueChanged write-back leaves bit 24

@@ -7,7 +7,7 @@ Public Class getlog
     ''' </summary>
     Dim flagEnd As Integer = 0 'メインルーチン断念フラグ
     Private Declare Auto Function searchComName Lib "search_devicemanager.dll" (ByRef comName As String) As Integer
-    Private Declare Function GetTickCount Lib "kernel32" () As Long
+    Private Declare Function GetTickCount Lib "kernel32" () As Integer
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = New Icon(My.Application.Info.DirectoryPath & sIconFilename)
@@ -137,7 +137,7 @@ Public Class getlog
                     Else
                         If recvData <> "" Then
                             ' 受信成功
-                            Select Case recvData.Substring(0, 2)
+                            Select Case Strings.Left(recvData, 2)
                                 Case "S0"
                                     main_seq = 8        ' 取得コマンド実行へ
                                 Case "S1"
@@ -182,7 +182,7 @@ Public Class getlog
                     Else
                         If recvData <> "" Then
                             ' 受信成功
-                            Select Case recvData.Substring(0, 2)
+                            Select Case Strings.Left(recvData, 2)
                                 ' "S2" ends the transfer; all rows so far are already in the work
                                 ' file.
                                 Case "S2"

@@ -12,7 +12,7 @@ Partial Public Class main_Renamed
 
         ' Only a 21-character frame starting with "A0" is decoded. Anything else, including the
         ' "00" passed before serial use, shows the plain voltage label.
-        If sdata.Length = 21 And sdata.Substring(0, 2) = "A0" Then
+        If sdata.Length = 21 AndAlso sdata.Substring(0, 2) = "A0" Then
 
             ' A valid frame resets the communication timeout counter.
             iCommTimeOut = 0

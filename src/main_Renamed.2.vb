@@ -354,7 +354,7 @@ Partial Public Class main_Renamed
                 MessageBox.Show("USB変換ドライバーが入っていません。" & ControlChars.NewLine & "ドライバーをインストールします。", "確認", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Dim app As System.Diagnostics.ProcessStartInfo = New System.Diagnostics.ProcessStartInfo("WScript.exe")
                 '管理者に対応(Win7～)
-                app.Arguments = My.Application.Info.DirectoryPath & "\uac_run.vbs" & " " & """" & My.Application.Info.DirectoryPath & "\autoInputKey.vbs" & """"
+                app.Arguments = """" & My.Application.Info.DirectoryPath & "\uac_run.vbs" & """" & " " & """" & My.Application.Info.DirectoryPath & "\autoInputKey.vbs" & """"
                 Dim p As New System.Diagnostics.Process
                 ' Process.Start does not wait, so the form is shown while the installer script is
                 ' still running.

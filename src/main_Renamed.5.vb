@@ -401,6 +401,7 @@ Partial Public Class main_Renamed
                 e.Graphics.DrawLine(DragMouseIcon100, iOldX_R_Before(7), iOldY_R_Before(7), iOldX_R_Before(9), iOldY_R_Before(9))
                 e.Graphics.DrawLine(DragMouseIcon100, iOldX_R_Before(9), iOldY_R_Before(9), iOldX_R_Before(DefMouseIconDrag), iOldY_R_Before(DefMouseIconDrag))
             End If
+            DragMouseIcon100.Dispose()
         Else
             MouseButtonsRight = GetTickCount()
             fMouseButtonsRight = False
@@ -503,7 +504,7 @@ err_open:
 
             '名前を付けて保存
             sFilename = CommonDialog1Save.FileName
-            block_save(sFilename)
+            If block_save(sFilename) = 1 Then Throw New IO.IOException(sFilename)
             iEditState = 0
         Catch
             MessageBox.Show("ブロックを保存できませんでした。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Stop)
@@ -518,7 +519,10 @@ err_open:
             mnu_save_as_Click(sender, e)
             Exit Sub
         End If
-        block_save(sFilename)
+        If block_save(sFilename) = 1 Then
+            MessageBox.Show("ブロックを保存できませんでした。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Stop)
+            Exit Sub
+        End If
         iEditState = 0
     End Sub
 

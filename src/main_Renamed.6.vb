@@ -137,9 +137,9 @@ Partial Public Class main_Renamed
 
         FileClose(1)
 
-        ' Versions compare as major plus minor / 10, so 2.3 becomes 2.3. A newer file is first
+        ' Versions compare by major, then by minor, so 1.15 is older than 2.0. A newer file is first
         ' loaded and then wiped, which also clears the file name.
-        If My.Application.Info.Version.Major + My.Application.Info.Version.Minor / 10 < ver_major + ver_minor / 10 Then
+        If My.Application.Info.Version.Major < ver_major Or (My.Application.Info.Version.Major = ver_major And My.Application.Info.Version.Minor < ver_minor) Then
             block_init()
             MsgBox(My.Resources.String4.ToString & My.Application.Info.AssemblyName & My.Resources.String5.ToString)
         End If
@@ -147,7 +147,7 @@ Partial Public Class main_Renamed
     End Sub
 
     ''' <summary>
-    ''' Returns 1 if the file cannot be opened for writing, and 0 after a full write.
+    ''' Returns 1 if the file cannot be opened or written, and 0 after a full write.
     ''' </summary>
     Private Function block_save(ByVal FileName As String) As Integer
 
@@ -162,12 +162,18 @@ Partial Public Class main_Renamed
         End Try
         ' The version header and the 400 records of seven fields, in row order, are what
         ' block_open reads back.
-        WriteLine(1, My.Application.Info.Version.Major, My.Application.Info.Version.Minor)
-        For iy = 0 To 19
-            For ix = 0 To 19
-                WriteLine(1, ix, iy, iType(ix, iy), iYes(ix, iy), NoTargets(ix, iy), iData1(ix, iy), iData2(ix, iy))
-            Next ix
-        Next iy
+        Try
+            WriteLine(1, My.Application.Info.Version.Major, My.Application.Info.Version.Minor)
+            For iy = 0 To 19
+                For ix = 0 To 19
+                    WriteLine(1, ix, iy, iType(ix, iy), iYes(ix, iy), NoTargets(ix, iy), iData1(ix, iy), iData2(ix, iy))
+                Next ix
+            Next iy
+        Catch
+            FileClose(1)
+            block_save = 1
+            Exit Function
+        End Try
         FileClose(1)
         block_save = 0
 

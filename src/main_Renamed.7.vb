@@ -1220,7 +1220,7 @@ Partial Public Class main_Renamed
                         ' is read separately below as the String82/String83 selector.
                         m = data1 And &HFE000000
                         m = m Or ((data1 And &HFF00) << 8)
-                        m = m Or ((data2 And &HFF000000) >> 16)
+                        m = m Or ((data2 And &HFF000000L) >> 16)
                         m = m Or ((data2 And &HFF00) >> 8)
                         For loop_t = 0 To 3 Step 1
                             ' Each byte uses its top two bits as an in-use flag and its low six
@@ -1325,7 +1325,7 @@ Partial Public Class main_Renamed
                             End If
                         End If
                         If (data2 And &HC0000000L) <> 0 Then
-                            If (((data2 And &H1F000000) >> 24) >= 25) Then
+                            If (((data2 And &H3F000000) >> 24) >= 25) Then
                                 m = m Or &H2000%
                             Else
                                 m = m Or &H1000%

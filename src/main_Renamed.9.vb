@@ -46,6 +46,7 @@ Partial Public Class main_Renamed
         fo = New System.Drawing.Font("MS UI Gothic", 9, FontStyle.Bold)
         fm.FormatFlags = 0
         e.Graphics.DrawString(sStr, fo, Brushes.Black, 20, 5, fm)
+        fo.Dispose()
         ' After the loops ixx equals ix and iyy equals iy, so ixx - 1 and iyy - 1 are the last
         ' column and row on this page. The four labels give the grid coordinates of the page
         ' corners and can run past 19 on edge pages.
@@ -53,15 +54,18 @@ Partial Public Class main_Renamed
         fo = New System.Drawing.Font("MS UI Gothic", 9, FontStyle.Bold)
         fm.FormatFlags = 0
         e.Graphics.DrawString(sStr, fo, Brushes.Black, e.PageBounds.Width - 90, 5, fm)
+        fo.Dispose()
 
         sStr = "X=" & CStr((iPageX - 1) * ix) & " Y=" & CStr((iPageY - 1) * iy + iyy - 1)
         fo = New System.Drawing.Font("MS UI Gothic", 9, FontStyle.Bold)
         fm.FormatFlags = 0
         e.Graphics.DrawString(sStr, fo, Brushes.Black, 20, e.PageBounds.Height - 15, fm)
+        fo.Dispose()
         sStr = "X=" & CStr((iPageX - 1) * ix + ixx - 1) & " Y=" & CStr((iPageY - 1) * iy + iyy - 1)
         fo = New System.Drawing.Font("MS UI Gothic", 9, FontStyle.Bold)
         fm.FormatFlags = 0
         e.Graphics.DrawString(sStr, fo, Brushes.Black, e.PageBounds.Width - 90, e.PageBounds.Height - 15, fm)
+        fo.Dispose()
 
         currentPage += 1
 

@@ -177,8 +177,10 @@ Public Class sensor
             'Проверка отмечены-ли чекбокс
             If (iSubData1 And CInt(2 ^ Index)) <> 0 Then
                 checkBoxMask(Index).CheckState = CheckState.Checked
+                checkBoxComp(Index).Enabled = False
             Else
                 checkBoxMask(Index).CheckState = CheckState.Unchecked
+                checkBoxComp(Index).Enabled = True
             End If
         Next
         For Index = 0 To checkBoxComp.Length - 1

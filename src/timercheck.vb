@@ -56,7 +56,7 @@ Public Class timercheck
 		'window title
 		Me.Text = "X=" & iX & " Y=" & iY
 
-		' Activated runs on every refocus; values outside 0 to 199 or 0 to 3 throw here.
+		' Activated runs on every refocus; values outside 0 to 208 or 0 to 3 throw here.
 		Me.HScroll1.Value = iSubData1
 		Me.ComboCompare.SelectedIndex = iSubData2
 		Me.ComboYes.SelectedIndex = iSubYes

@@ -52,7 +52,7 @@ Partial Class timerset
         '
         Me.HScroll1.Cursor = System.Windows.Forms.Cursors.Default
         resources.ApplyResources(Me.HScroll1, "HScroll1")
-        Me.HScroll1.Maximum = 199
+        Me.HScroll1.Maximum = 208
         Me.HScroll1.Name = "HScroll1"
         Me.HScroll1.TabStop = True
         '

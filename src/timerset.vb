@@ -33,7 +33,8 @@ Public Class timerset
     Private Sub timerset_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         Me.Text = "X=" & CStr(iX) & " Y=" & CStr(iY)
 
-        ' HScroll1 accepts only 0 to 199, so a stored iData1 outside that range throws here.
+        ' HScroll1 accepts only 0 to 208 (the bar itself stops at 199), so a stored iData1
+        ' outside that range throws here.
         HScroll1.Value = iSubData1
 
         ComboYes.SelectedIndex = iSubYes

@@ -226,7 +226,7 @@ Public Class transfer
                     If (GetTickCount() - ilast) >= 5000 Then
                         iwait = 91
                     ElseIf (recvData <> "") Then
-                        If (recvData.Substring(0, 2) = "E0") Then
+                        If (Strings.Left(recvData, 2) = "E0") Then
                             'データの初期化が終わったのでデータの書き込みへ
                             iwait = 8
                         Else
@@ -286,7 +286,7 @@ Public Class transfer
                     If (GetTickCount() - ilast) >= 5000 Then
                         iwait = 92
                     ElseIf (recvData <> "") Then
-                        If (recvData.Substring(0, 2) = "F0") Then
+                        If (Strings.Left(recvData, 2) = "F0") Then
                             'データの追加が終わったので次のデータをよみに行きます
                             iwait = 9
                         Else
@@ -315,7 +315,7 @@ Public Class transfer
                     If (GetTickCount() - ilast) >= 5000 Then
                         iwait = 92
                     ElseIf (recvData <> "") Then
-                        If (recvData.Substring(0, 2) = "R0") Then
+                        If (Strings.Left(recvData, 2) = "R0") Then
                             'データの書き込み後処理が終わった 
                             iwait = 99
                         Else
@@ -383,6 +383,7 @@ Public Class transfer
                     My.Application.Info.DirectoryPath & "\" & sFilename, "/f=""" & sBatchpath & "\firmware.mot"" /c=" & sComport.Substring(3, sComport.Length - 3) & " /v=1 /s /e=1")
                 ' This blocks the UI thread until the writer exits.
                 p.WaitForExit()
+                p.Dispose()
 
                 MessageBox.Show("■書き込みができた場合" & ControlChars.CrLf & "①" & main_Renamed.GetCarName() & "のUSBケーブルを抜いてください。" & ControlChars.CrLf & "②電源を入れてください。【ピッポッっと音が鳴ります！】" & ControlChars.CrLf & "③USBケーブルを接続して、OKボタンを押してください。" & ControlChars.CrLf & ControlChars.CrLf & "■書き込みができない場合" & ControlChars.CrLf & "USBケーブルの接続など確認して再度、ファームウェアを書き込んでください。", "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 

@@ -10,7 +10,7 @@ Public Class version
         Me.CancelButton = Button1
         ' ソフトウェア名をキャプション、ラベルにセット
         Me.Text = My.Application.Info.AssemblyName & " Ver." & _
-                    My.Application.Info.Version.Major.ToString("##") & "." & _
+                    My.Application.Info.Version.Major.ToString("0") & "." & _
                     My.Application.Info.Version.Minor.ToString("00") & "." & _
                     My.Application.Info.Version.Build.ToString("00") & "." & _
                     My.Application.Info.Version.Revision.ToString("00")

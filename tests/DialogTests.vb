@@ -197,7 +197,7 @@ Public Class DialogTests
 
     <Fact>
     Sub AnalogSetsComparisonThresholdAndCondition()
-        Dim cells = Edit(Of analog)("1", {({15, 0, 1, 0, 0})},
+        Dim cells = Edit(Of analog)("1", {({15, 0, 1, 0, 0}), ({15, 0, 1, &H72000000, &H72}), ({15, 0, 1, &H40000000, 0})},
             Sub(d)
                 d.ComboCompare7.SelectedIndex = 1
                 d.NumericUpDown_Analog7.Value = 60
@@ -205,8 +205,42 @@ Public Class DialogTests
                 d.ComboCompare0.SelectedIndex = 2
                 d.NumericUpDown_Analog0.Value = 20
                 d.CommandOk.PerformClick()
+            End Sub,
+            Sub(d) d.CommandOk.PerformClick(),
+            Sub(d)
+                d.NumericUpDown_Analog7.Value = 50
+                d.CommandOk.PerformClick()
             End Sub)
         Assert.Equal({15, 0, 1, &H5F000000, &H8A}, cells(0))
+        ' Thresholds of 100 on inputs 7 and 0 are kept.
+        Assert.Equal({15, 0, 1, &H72000000, &H72}, cells(1))
+        ' Input 7 keeps its threshold in steps of 4, apart from the any/all bit.
+        Assert.Equal({15, 0, 1, &H58000000, 0}, cells(2))
+    End Sub
+
+    <Fact>
+    Sub AnalogBlockOnTheGridLabelsOnlyTheInputsInUse()
+        Dim differ As Integer
+        Ui.Run(Sub()
+                   Ui.WriteIni("COM1", "30", "30", "0", "0", "1", "1.50", "2.00", "1", "512")
+                   Dim f As main_Renamed = Ui.StartMain()
+                   ' Input 3 in use with a threshold of 0, beside a block with no input in use.
+                   iType(2, 2) = 15 : iData2(2, 2) = &H80000000
+                   iType(3, 2) = 15
+                   Using shot As New Drawing.Bitmap(f.Picture1.Width, f.Picture1.Height), g As Drawing.Graphics = Drawing.Graphics.FromImage(shot)
+                       Ui.Raise(f.Picture1, "OnPaint", New PaintEventArgs(g, New Drawing.Rectangle(0, 0, shot.Width, shot.Height)))
+                       ' The first row's labels of inputs 7 and 5 are blank on both blocks.
+                       For dx As Integer = 0 To 29
+                           For dy As Integer = 27 To 40
+                               Dim at As Integer = DefArrowSizeX + 2 * (DefBlockSizeX + DefArrowSizeX) + 3 + dx
+                               If shot.GetPixel(at, DefArrowSizeY + 2 * (DefBlockSizeY + DefArrowSizeY) + dy) <> shot.GetPixel(at + DefBlockSizeX + DefArrowSizeX, DefArrowSizeY + 2 * (DefBlockSizeY + DefArrowSizeY) + dy) Then differ += 1
+                           Next
+                       Next
+                   End Using
+                   iType(2, 2) = 0 : iData2(2, 2) = 0 : iType(3, 2) = 0
+                   f.Close()
+               End Sub)
+        Assert.Equal(0, differ)
     End Sub
 
     <Fact>

@@ -226,7 +226,10 @@ Public Class EditTests
         Dim prog As String = Path.Combine(dir, "prog.blo")
         Dim newer As String = Path.Combine(dir, "newer.blo")
         File.WriteAllText(newer, "99,0" & vbCrLf & "3,3,1,0,1,0,0" & vbCrLf)
-        Dim start, edited, saved, newAsked, reopened, refused, closeAsked As String
+        Dim gone As String = Path.Combine(dir, "gone")
+        Dim older As String = Path.Combine(dir, "older.blo")
+        File.WriteAllText(older, "0,15" & vbCrLf & "3,3,1,0,1,0,0" & vbCrLf)
+        Dim start, edited, saved, newAsked, reopened, refused, olderRefused, olderOpened, closeAsked, unsaved As String
         Dim stillOpen As Boolean
         Ui.Run(Sub()
                    Dim f As main_Renamed = EditTests.Start()
@@ -246,10 +249,24 @@ Public Class EditTests
                    Ui.AnswerFile(newer)
                    f.mnu_open.PerformClick()
                    refused &= " " & f.Text & " " & Cells(2, 3, 3, 3)
+                   Dim pending As Windows.Forms.Timer = Ui.AnswerBox(DialogResult.OK, Sub(s) olderRefused = s)
+                   Ui.AnswerFile(older)
+                   f.mnu_open.PerformClick()
+                   pending.Stop()
+                   olderOpened = f.Text & " " & Cells(3, 3)
                    Lay(f, f.Button1, 4, 4)
                    Ui.AnswerBox(DialogResult.Cancel, Sub(s) closeAsked = s)
                    f.mnu_end.PerformClick()
                    stillOpen = f.Visible
+                   ' Saved into a folder that then goes, as with a drive taken out.
+                   Directory.CreateDirectory(gone)
+                   Ui.AnswerFile(Path.Combine(gone, "gone.blo"))
+                   f.mnu_save_as.PerformClick()
+                   Directory.Delete(gone, True)
+                   pending = Ui.AnswerBox(DialogResult.OK, Sub(s) unsaved = s)
+                   f.mnu_save.PerformClick()
+                   pending.Stop()
+                   unsaved &= " " & f.Text
                    CloseDiscarding(f)
                End Sub)
         Assert.StartsWith("pblock Ver.1", start)
@@ -263,8 +280,12 @@ Public Class EditTests
         Assert.Equal(Res.GetString("String3"), newAsked)
         Assert.Equal("prog.blo - " & start & " 5/0/1 0/0/0 sel", reopened)
         Assert.Equal(Res.GetString("String4") & "pblock" & Res.GetString("String5") & " " & start & " 0/0/0 0/0/0 sel", refused)
+        ' A file of an older version whose minor number has two digits opens.
+        Assert.Null(olderRefused)
+        Assert.Equal("older.blo - " & start & " 1/0/1 sel", olderOpened)
         Assert.Equal(Res.GetString("String3"), closeAsked)
         Assert.True(stillOpen)
+        Assert.Equal("ブロックを保存できませんでした。 gone.blo - " & start, unsaved)
     End Sub
 
     <Fact>

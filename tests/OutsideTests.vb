@@ -70,17 +70,20 @@ Public Class OutsideTests
     <Fact>
     Sub MissingUsbDriverIsInstalledAtStart()
         Const key As String = "SYSTEM\CurrentControlSet\Enum\FTDIBUS"
-        Dim box As String = Nothing
+        Dim box As String = Nothing, ran As String = Nothing
         File.Delete(LogOf("WScript.exe"))
         Microsoft.Win32.Registry.LocalMachine.DeleteSubKey(key, False)
         Ui.Run(Sub()
                    Ui.AnswerBox(DialogResult.OK, Sub(s) box = s)
                    Dim f As main_Renamed = pblock.My.MyProject.Forms.main_Renamed
                    f.Show()
-                   Report("WScript.exe")
+                   ran = Report("WScript.exe")
                    f.Close()
                End Sub)
         Assert.Contains("USB", box)
+        ' Each script's path reaches the script host whole.
+        Dim dir As String = Path.GetDirectoryName(GetType(main_Renamed).Assembly.Location)
+        Assert.Contains(" ran " & dir & "\uac_run.vbs " & dir & "\autoInputKey.vbs:", ran)
         Using k As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(key)
             Assert.NotNull(k)
         End Using

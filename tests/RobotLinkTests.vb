@@ -42,6 +42,27 @@ Class Robot
         Return Process.Start(New ProcessStartInfo(file, args) With {.UseShellExecute = False})
     End Function
 
+    ''' <summary>For a silent robot: answers each command line found in replies with its reply, on a thread of its own, until the link goes.</summary>
+    Sub Answer(ByVal replies As Dictionary(Of String, String))
+        Dim t As New Thread(Sub()
+                                Try
+                                    Using link As New FileStream(Tty, FileMode.Open, FileAccess.ReadWrite), r As New StreamReader(link)
+                                        Do
+                                            Dim line As String = r.ReadLine()
+                                            If replies.ContainsKey(line) Then
+                                                Dim b() As Byte = Text.Encoding.ASCII.GetBytes(replies(line))
+                                                link.Write(b, 0, b.Length)
+                                                link.Flush()
+                                            End If
+                                        Loop
+                                    End Using
+                                Catch
+                                End Try
+                            End Sub)
+        t.IsBackground = True
+        t.Start()
+    End Sub
+
     ''' <summary>Stops the robot and socat and takes the links away, as unplugging the cable does.</summary>
     Sub Dispose() Implements IDisposable.Dispose
         For Each p As Process In parts
@@ -76,6 +97,7 @@ Public Class LiveSensorTests
     <Fact>
     Sub StatusBarShowsTheRobotsSensorsAndFollowsThem()
         Dim seen(2) As String
+        Dim kept As Boolean
         Ui.Run(Sub()
                    Ui.WriteIni("COM1", "30", "30", "0", "0", "1", "1.50", "2.00", "1", "512")
                    Dim f As main_Renamed
@@ -86,8 +108,19 @@ Public Class LiveSensorTests
                        seen(1) = WaitStatus(f, "4.2V")
                    End Using
                    seen(2) = WaitStatus(f, pblock.My.Resources.String_Voltage)
+                   ' A robot that answers each poll with a bare line end.
+                   Using bare As New Robot(3, "", silent:=True)
+                       bare.Answer(New Dictionary(Of String, String) From {{"A", vbCrLf}})
+                       Dim sw As Stopwatch = Stopwatch.StartNew()
+                       While Not f.SerialPort1.IsOpen AndAlso sw.ElapsedMilliseconds < 15000
+                           Ui.Pump(50)
+                       End While
+                       Ui.Pump(2500)
+                       kept = f.SerialPort1.IsOpen
+                   End Using
                    f.Close()
                End Sub)
+        Assert.True(kept)
         Assert.Equal(pblock.My.Resources.String85 & "4.8V " & pblock.My.Resources.String88 & "bit7=100% bit6=45% bit5=7% bit4=0% bit3=12% bit2=30% bit1=99% bit0=5% ", seen(0))
         Assert.Equal(pblock.My.Resources.String85 & "4.2V bit7=0% bit6=0% bit5=0% bit4=0% bit3=60% bit2=70% bit1=80% bit0=90% ", seen(1))
         Assert.Equal(pblock.My.Resources.String_Voltage, seen(2))
@@ -159,7 +192,7 @@ Public Class TransferTests
 
     <Fact>
     Sub SilentRobotAsksForFirmwareAndRefusedPacketIsATransferError()
-        Dim question As String = Nothing, failure As String = Nothing
+        Dim question As String = Nothing, failure As String = Nothing, notErased As String = Nothing
         Ui.Run(Sub()
                    Ui.WriteIni("COM1", "30", "30", "0", "0", "1", "1.50", "2.00", "0", "512")
                    Dim f As main_Renamed = Ui.StartMain()
@@ -177,10 +210,17 @@ Public Class TransferTests
                        Ui.AnswerBox(DialogResult.OK, Sub(t) failure = t)
                        f.ButtonTransfer.PerformClick()
                    End Using
+                   ' A robot that answers the erase with a bare line end.
+                   Using bare As New Robot(3, "", silent:=True)
+                       bare.Answer(New Dictionary(Of String, String) From {{"V", "V1.0" & vbCrLf}, {"E", vbCrLf}})
+                       Ui.AnswerBox(DialogResult.OK, Sub(t) notErased = t)
+                       f.ButtonTransfer.PerformClick()
+                   End Using
                    f.Close()
                End Sub)
         Assert.Contains("ファームウェアを書き込みますか", question)
         Assert.StartsWith("転送エラーです。(11)", failure)
+        Assert.StartsWith("データエリアを削除できません。", notErased)
     End Sub
 End Class
 

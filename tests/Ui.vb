@@ -51,14 +51,14 @@ Module Ui
         WhenOpen(Function(f) TypeOf f Is T, Sub(f) act(CType(f, T)))
     End Sub
 
-    ''' <summary>Answers the next message box with result, handing its text to seen.</summary>
-    Sub AnswerBox(ByVal result As DialogResult, Optional ByVal seen As Action(Of String) = Nothing)
-        WhenOpen(Function(f) f.GetType().Name = "MessageBoxForm",
-                 Sub(f)
-                     If seen IsNot Nothing Then seen(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
-                     f.DialogResult = result
-                 End Sub)
-    End Sub
+    ''' <summary>Answers the next message box with result, handing its text to seen; Stop on the timer returned takes the answer back.</summary>
+    Function AnswerBox(ByVal result As DialogResult, Optional ByVal seen As Action(Of String) = Nothing) As Windows.Forms.Timer
+        Return WhenOpen(Function(f) f.GetType().Name = "MessageBoxForm",
+                        Sub(f)
+                            If seen IsNot Nothing Then seen(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
+                            f.DialogResult = result
+                        End Sub)
+    End Function
 
     ''' <summary>Answers the next file or print dialog (on Mono a form of type DialogForm) as a user does: types name, if any, into its file name box and presses its OK button.</summary>
     Sub AnswerFile(Optional ByVal name As String = Nothing)
@@ -77,8 +77,8 @@ Module Ui
         Pump(10)
     End Sub
 
-    ''' <summary>Acts on the next visible form that match picks, from inside its modal loop.</summary>
-    Sub WhenOpen(ByVal match As Func(Of Form, Boolean), ByVal act As Action(Of Form))
+    ''' <summary>Acts on the next visible form that match picks, from inside its modal loop, by the timer returned.</summary>
+    Function WhenOpen(ByVal match As Func(Of Form, Boolean), ByVal act As Action(Of Form)) As Windows.Forms.Timer
         Dim tm As New Windows.Forms.Timer With {.Interval = 50}
         AddHandler tm.Tick, Sub()
                                 For Each f As Form In Application.OpenForms
@@ -90,5 +90,6 @@ Module Ui
                                 Next
                             End Sub
         tm.Start()
-    End Sub
+        Return tm
+    End Function
 End Module
