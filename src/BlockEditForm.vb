@@ -84,6 +84,6 @@ Partial Public Class BlockEditForm
 
 	Private Sub Picture1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Picture1.Paint
 		' The preview draws from the working copy only, never from the grid.
-		main_Renamed.block_change(e.Graphics, 0, 0, iSubType, iSubYes, iSubNo, iSubData1, iSubData2, False)
+		main.block_change(e.Graphics, 0, 0, iSubType, iSubYes, iSubNo, iSubData1, iSubData2, False)
 	End Sub
 End Class

@@ -138,6 +138,6 @@ Public Class BlockEditorDialog
 
     Private Sub Picture1_Paint(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.PaintEventArgs) Handles Picture1.Paint
         ' The preview is drawn from the working fields, not the stored arrays.
-        main_Renamed.block_change(eventArgs.Graphics, 0, 0, iSubType, iSubYes, iSubNo, iSubData1, iSubData2, False)
+        main.block_change(eventArgs.Graphics, 0, 0, iSubType, iSubYes, iSubNo, iSubData1, iSubData2, False)
     End Sub
 End Class

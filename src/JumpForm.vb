@@ -86,6 +86,6 @@ Public Class JumpForm
 
     Private Sub Picture1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Picture1.Paint
         ' Draws the pending values, not the grid cell.
-        My.Forms.main_Renamed.block_change(e.Graphics, 0, 0, iSubType, iSubYes, iSubNo, iSubData1, iSubData2, False)
+        main.block_change(e.Graphics, 0, 0, iSubType, iSubYes, iSubNo, iSubData1, iSubData2, False)
     End Sub
 End Class

@@ -110,7 +110,7 @@ Public Class LedEditForm
         End If
     End Sub
     Private Sub Picture1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Picture1.Paint
-        main_Renamed.block_change(e.Graphics, 0, 0, iSubType, iSubYes, iSubNo, iSubData1, iSubData2, False)
+        main.block_change(e.Graphics, 0, 0, iSubType, iSubYes, iSubNo, iSubData1, iSubData2, False)
     End Sub
 
     Private Sub checkBoxLed_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)

@@ -497,7 +497,7 @@ Public Class analog
     Private Sub Picture1_Paint(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.PaintEventArgs) Handles Picture1.Paint
         ' Draws from iSub*, so the preview shows unsaved edits. Every handler calls Invalidate to
         ' trigger this repaint.
-        main_Renamed.block_change(eventArgs.Graphics, 0, 0, iSubType, iSubYes, iSubNo, iSubData1, iSubData2, False)
+        main.block_change(eventArgs.Graphics, 0, 0, iSubType, iSubYes, iSubNo, iSubData1, iSubData2, False)
     End Sub
 
 End Class

@@ -129,7 +129,7 @@ Public Class dipsw
     End Sub
 
     Private Sub Picture1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Picture1.Paint
-        main_Renamed.block_change(e.Graphics, 0, 0, iSubType, iSubYes, iSubNo, iSubData1, iSubData2, False)
+        main.block_change(e.Graphics, 0, 0, iSubType, iSubYes, iSubNo, iSubData1, iSubData2, False)
     End Sub
 
     Private Sub checkBoxComp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)

@@ -42,7 +42,7 @@ Public Class getlog
         ' temp.tmp empty each time.
         Try
             ' ワークファイル作成
-            FileOpen(1, main_Renamed.GetSettingPath() & "temp.tmp", OpenMode.Output)
+            FileOpen(1, main.GetSettingPath() & "temp.tmp", OpenMode.Output)
         Catch
             MessageBox.Show("ログ保存作業ファイルを開けません。" & vbCrLf & "ブロック・コマンダーを再インストールしてください。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
             main_seq = 99
@@ -59,7 +59,7 @@ Public Class getlog
 
             Select Case main_seq
                 Case 0 ' 接続前確認画面
-                    TextBox_Info.Text = main_Renamed.GetCarName() & "の電源を入れた状態で、USBケーブルを接続してください。"
+                    TextBox_Info.Text = main.GetCarName() & "の電源を入れた状態で、USBケーブルを接続してください。"
                     main_seq = 1
 
                 Case 1 ' 接続を試す
@@ -68,7 +68,7 @@ Public Class getlog
                     End If
 
                 Case 2 ' 確認通信のために初期メッセージを表示
-                    TextBox_Info.Text = "通信できるか確認中です。(COM" & main_Renamed.get_com_no().ToString & ")"
+                    TextBox_Info.Text = "通信できるか確認中です。(COM" & main.get_com_no().ToString & ")"
                     main_seq = 3
 
                 Case 3 ' 確認通信開始
@@ -256,7 +256,7 @@ Public Class getlog
 
                         Try
                             ' コピー
-                            System.IO.File.Copy(main_Renamed.GetSettingPath() & "temp.tmp", CommonDialog1Save.FileName)
+                            System.IO.File.Copy(main.GetSettingPath() & "temp.tmp", CommonDialog1Save.FileName)
                         Catch
                             ' 書き込み例外
                             main_seq = 95
@@ -266,7 +266,7 @@ Public Class getlog
 
                         Try
                             ' コピー成功なら作業ファイルを消す
-                            System.IO.File.Delete(main_Renamed.GetSettingPath() & "temp.tmp")
+                            System.IO.File.Delete(main.GetSettingPath() & "temp.tmp")
                         Catch
                             ' ファイルがなかった場合の例外処理、何もしない
                         End Try
@@ -276,19 +276,19 @@ Public Class getlog
                     main_seq = 99
 
                 Case 91 ' エラー終了中断
-                    MessageBox.Show("通信ができません。" & vbCrLf & main_Renamed.GetCarName() & "を確認してください。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    MessageBox.Show("通信ができません。" & vbCrLf & main.GetCarName() & "を確認してください。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     main_seq = 99
 
                 Case 92 ' フォーマットエラー終了中断
-                    MessageBox.Show("ログデータが保存されていません。" & vbCrLf & main_Renamed.GetCarName() & "を確認してください。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    MessageBox.Show("ログデータが保存されていません。" & vbCrLf & main.GetCarName() & "を確認してください。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     main_seq = 99
 
                 Case 93 ' 不明な受信信号エラー
-                    MessageBox.Show("不明な受信データです。" & vbCrLf & main_Renamed.GetCarName() & "を確認してください。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    MessageBox.Show("不明な受信データです。" & vbCrLf & main.GetCarName() & "を確認してください。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     main_seq = 99
 
                 Case 94 ' データ受信失敗エラー
-                    MessageBox.Show("データを受信できません。" & vbCrLf & main_Renamed.GetCarName() & "を確認してください。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    MessageBox.Show("データを受信できません。" & vbCrLf & main.GetCarName() & "を確認してください。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     main_seq = 99
 
                 Case 95 ' ファイル書き込み失敗エラー
@@ -323,7 +323,7 @@ Public Class getlog
         com_no = -1
 
         If SerialPort1.IsOpen = False Then
-            com_no = main_Renamed.get_com_no()
+            com_no = main.get_com_no()
             If com_no <> -1 Then
                 Try
                     SerialPort1.PortName = "COM" & com_no.ToString

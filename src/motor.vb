@@ -136,7 +136,7 @@ Public Class motor
     End Sub
 
     Private Sub Picture1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Picture1.Paint
-        main_Renamed.block_change(e.Graphics, 0, 0, iSubType, iSubYes, iSubNo, iSubData1, iSubData2, False)
+        main.block_change(e.Graphics, 0, 0, iSubType, iSubYes, iSubNo, iSubData1, iSubData2, False)
     End Sub
 
     Private Sub Button_PWM_L_UP_MouseDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button_PWM_L_UP.MouseDown
@@ -256,7 +256,7 @@ Public Class motor
         PWM_R_set(0, 0)
     End Sub
 
-    Private Sub main_Renamed_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub motor_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Select Case e.KeyData
             Case Keys.Up
                 If TextBox_PWM_L.Focused = True Then

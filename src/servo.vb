@@ -111,7 +111,7 @@ Public Class servo
 
     Private Sub Picture1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Picture1.Paint
         ' The preview is drawn from the working values, not from the grid.
-        main_Renamed.block_change(e.Graphics, 0, 0, iSubType, iSubYes, iSubNo, iSubData1, iSubData2, False)
+        main.block_change(e.Graphics, 0, 0, iSubType, iSubYes, iSubNo, iSubData1, iSubData2, False)
     End Sub
 
     Private Sub Button_Servo_UP_MouseDown(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles Button_Servo_UP.MouseDown

@@ -143,7 +143,7 @@ Public Class transfer
             Select Case iwait
                 Case 0
                     '初期画面処理
-                    TextBox_Info.Text = main_Renamed.GetCarName() & "の電源を入れた状態で、USBケーブルを接続してください。"
+                    TextBox_Info.Text = main.GetCarName() & "の電源を入れた状態で、USBケーブルを接続してください。"
                     iwait = 1
                 Case 1
                     'コネクト試験
@@ -152,7 +152,7 @@ Public Class transfer
                     End If
                 Case 2
                     'IDを取得する
-                    TextBox_Info.Text = "通信できるか確認中です。" & "(COM" & main_Renamed.get_com_no().ToString & ")"
+                    TextBox_Info.Text = "通信できるか確認中です。" & "(COM" & main.get_com_no().ToString & ")"
                     ilast = GetTickCount()
                     iwait = 31
                 Case 31
@@ -324,11 +324,11 @@ Public Class transfer
                     End If
                 Case 91
                     'データエリアがクリアできない
-                    MessageBox.Show("データエリアを削除できません。" & ControlChars.Cr & ControlChars.Lf & main_Renamed.GetCarName() & "を確認してください。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    MessageBox.Show("データエリアを削除できません。" & ControlChars.Cr & ControlChars.Lf & main.GetCarName() & "を確認してください。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     iwait = 99
                 Case 92
                     'データの転送エラー
-                    MessageBox.Show("転送エラーです。(" & iw.ToString & ")" & ControlChars.Cr & ControlChars.Lf & main_Renamed.GetCarName() & "を確認してください。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    MessageBox.Show("転送エラーです。(" & iw.ToString & ")" & ControlChars.Cr & ControlChars.Lf & main.GetCarName() & "を確認してください。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     iwait = 99
             End Select
         Loop
@@ -365,7 +365,7 @@ Public Class transfer
     Public Sub FirmwareWrite()
         'ファームウェア(キャラメル１用)を書き込む
         Dim sFilename As String
-        Dim ret As DialogResult = MessageBox.Show("①USBケーブルを抜いてください。" & ControlChars.CrLf & "②" & main_Renamed.GetCarName() & "の電源がOFFの状態で、" & ControlChars.CrLf & "" & ChrW(12288) & "USBケーブルを接続してください。" & ControlChars.CrLf & "③接続ができたら、OKボタンを押してください。", "ファームウェアの書き替え", MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
+        Dim ret As DialogResult = MessageBox.Show("①USBケーブルを抜いてください。" & ControlChars.CrLf & "②" & main.GetCarName() & "の電源がOFFの状態で、" & ControlChars.CrLf & "" & ChrW(12288) & "USBケーブルを接続してください。" & ControlChars.CrLf & "③接続ができたら、OKボタンを押してください。", "ファームウェアの書き替え", MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
 
         If (ret = DialogResult.OK) Then
 
@@ -376,7 +376,7 @@ Public Class transfer
                     Case Else : sFilename = "r8c_writer_eng.exe"
                 End Select
                 Dim a As Integer
-                a = main_Renamed.get_com_no()
+                a = main.get_com_no()
 
                 Dim p As System.Diagnostics.Process = _
                     System.Diagnostics.Process.Start( _
@@ -385,7 +385,7 @@ Public Class transfer
                 p.WaitForExit()
                 p.Dispose()
 
-                MessageBox.Show("■書き込みができた場合" & ControlChars.CrLf & "①" & main_Renamed.GetCarName() & "のUSBケーブルを抜いてください。" & ControlChars.CrLf & "②電源を入れてください。【ピッポッっと音が鳴ります！】" & ControlChars.CrLf & "③USBケーブルを接続して、OKボタンを押してください。" & ControlChars.CrLf & ControlChars.CrLf & "■書き込みができない場合" & ControlChars.CrLf & "USBケーブルの接続など確認して再度、ファームウェアを書き込んでください。", "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                MessageBox.Show("■書き込みができた場合" & ControlChars.CrLf & "①" & main.GetCarName() & "のUSBケーブルを抜いてください。" & ControlChars.CrLf & "②電源を入れてください。【ピッポッっと音が鳴ります！】" & ControlChars.CrLf & "③USBケーブルを接続して、OKボタンを押してください。" & ControlChars.CrLf & ControlChars.CrLf & "■書き込みができない場合" & ControlChars.CrLf & "USBケーブルの接続など確認して再度、ファームウェアを書き込んでください。", "確認", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
             Catch
                 MessageBox.Show("書き込みソフトが実行できません。" & ControlChars.CrLf & "ブロック・コマンダーを再インストールしてください。", "書き込みソフトが実行できません", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -402,7 +402,7 @@ Public Class transfer
 
         If SerialPort1.IsOpen = False Then
             ' -1 means no port is known. The function returns 0, so the caller keeps polling.
-            iret = main_Renamed.get_com_no()
+            iret = main.get_com_no()
             If (iret = -1) Then   'COMポート探し
                 iReady = 0
             Else

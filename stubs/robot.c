@@ -1,5 +1,5 @@
 /* Stand-in for the robot car at the far end of the USB serial link (38400 baud). It speaks the
- * robot's side of the protocol that main_Renamed, transfer and getlog speak, on its end of a
+ * robot's side of the protocol that main, transfer and getlog speak, on its end of a
  * pseudo-terminal pair made by socat, whose other end is the program's COM<n>:
  *     socat pty,raw,echo=0,link=COM3 pty,raw,echo=0,link=robot.tty &
  *     ./robot robot.tty robot.txt program.bin

@@ -5,7 +5,7 @@ Public Class DialogTests
         Dim cells(blocks.Length - 1)() As Integer
         Ui.Run(Sub()
                    Ui.WriteIni("COM1", "30", "30", "0", "0", "1", "1.50", "2.00", body, "512")
-                   Dim f As main_Renamed = Ui.StartMain()
+                   Dim f As main = Ui.StartMain()
                    For i As Integer = 0 To blocks.Length - 1
                        iType(2 + i, 2) = blocks(i)(0) : iYes(2 + i, 2) = blocks(i)(1) : NoTargets(2 + i, 2) = blocks(i)(2) : iData1(2 + i, 2) = blocks(i)(3) : iData2(2 + i, 2) = blocks(i)(4)
                    Next
@@ -223,7 +223,7 @@ Public Class DialogTests
         Dim differ As Integer
         Ui.Run(Sub()
                    Ui.WriteIni("COM1", "30", "30", "0", "0", "1", "1.50", "2.00", "1", "512")
-                   Dim f As main_Renamed = Ui.StartMain()
+                   Dim f As main = Ui.StartMain()
                    ' Input 3 in use with a threshold of 0, beside a block with no input in use.
                    iType(2, 2) = 15 : iData2(2, 2) = &H80000000
                    iType(3, 2) = 15
@@ -247,7 +247,7 @@ Public Class DialogTests
     Sub VersionShowsNameAndVersion()
         Dim title As String = "", shown As String = ""
         Ui.Run(Sub()
-                   Dim f As main_Renamed = Ui.StartMain()
+                   Dim f As main = Ui.StartMain()
                    Ui.WhenShown(Of version)(Sub(d)
                 Ui.Raise(d, "OnActivated", EventArgs.Empty)
                 title = d.Text

@@ -4,7 +4,7 @@ Public Class EditTests
     Private Shared ReadOnly Res As Resources.ResourceManager = pblock.My.Resources.ResourceManager
 
     ''' <summary>Opens the main window with the given body type and White line, powers 30.</summary>
-    Private Shared Function Start(Optional ByVal body As String = "1") As main_Renamed
+    Private Shared Function Start(Optional ByVal body As String = "1") As main
         Ui.WriteIni("COM1", "30", "30", "0", "0", "1", "1.50", "2.00", body, "512")
         Return Ui.StartMain()
     End Function
@@ -31,12 +31,12 @@ Public Class EditTests
         Return Module1.DefArrowSizeX + (Module1.DefBlockSizeX + Module1.DefArrowSizeX) * c + Module1.DefBlockSizeX \ 2
     End Function
 
-    Private Shared Sub Click(ByVal f As main_Renamed, ByVal cx As Integer, ByVal cy As Integer)
+    Private Shared Sub Click(ByVal f As main, ByVal cx As Integer, ByVal cy As Integer)
         Drag(f, cx, cy, cx, cy)
     End Sub
 
     ''' <summary>Drags with the left button on the grid from cell (x1, y1) to cell (x2, y2); the same cell is a click.</summary>
-    Private Shared Sub Drag(ByVal f As main_Renamed, ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer)
+    Private Shared Sub Drag(ByVal f As main, ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer)
         Mouse(f.Picture1, "Move", MouseButtons.None, Cell(x1), Cell(y1))
         Mouse(f.Picture1, "Down", MouseButtons.Left, Cell(x1), Cell(y1))
         If x1 <> x2 Or y1 <> y2 Then
@@ -54,12 +54,12 @@ Public Class EditTests
         Mouse(b, "Up", MouseButtons.Left, formX - b.Left, formY - b.Top)
     End Sub
 
-    Private Shared Sub DragPalette(ByVal f As main_Renamed, ByVal b As Button, ByVal cx As Integer, ByVal cy As Integer)
+    Private Shared Sub DragPalette(ByVal f As main, ByVal b As Button, ByVal cx As Integer, ByVal cy As Integer)
         DragPalette(b, f.Picture2.Left + f.Picture1.Left + Cell(cx), f.Picture2.Top + f.Picture1.Top + Cell(cy))
     End Sub
 
     ''' <summary>Lays the block of palette button b on cell (cx, cy) by selecting the cell and clicking the button.</summary>
-    Private Shared Sub Lay(ByVal f As main_Renamed, ByVal b As Button, ByVal cx As Integer, ByVal cy As Integer)
+    Private Shared Sub Lay(ByVal f As main, ByVal b As Button, ByVal cx As Integer, ByVal cy As Integer)
         Click(f, cx, cy)
         b.PerformClick()
         Ui.Pump(10)
@@ -80,7 +80,7 @@ Public Class EditTests
         Return s
     End Function
 
-    Private Shared Sub CloseDiscarding(ByVal f As main_Renamed)
+    Private Shared Sub CloseDiscarding(ByVal f As main)
         Ui.AnswerBox(DialogResult.No)
         f.Close()
     End Sub
@@ -89,7 +89,7 @@ Public Class EditTests
     Sub PaletteDragLaysBlockWithDefaultExits()
         Dim laid As String = Nothing, asked As String = Nothing, kept As String = Nothing, outside As String = Nothing
         Ui.Run(Sub()
-                   Dim f As main_Renamed = Start()
+                   Dim f As main = Start()
                    Click(f, 0, 0)
                    DragPalette(f, f.Button5, 2, 1)
                    laid = Cells(2, 1)
@@ -110,7 +110,7 @@ Public Class EditTests
     Sub PaletteClickPastesAndNopLaysAChain()
         Dim one As String = Nothing, chain As String = Nothing
         Ui.Run(Sub()
-                   Dim f As main_Renamed = Start()
+                   Dim f As main = Start()
                    Lay(f, f.Button1, 3, 3)
                    one = Cells(3, 3)
                    Drag(f, 1, 5, 3, 5)
@@ -126,7 +126,7 @@ Public Class EditTests
     Sub SelectAndMoveBlocks()
         Dim ctrl, moved, undone, offAsked, offBack, overAsked, overBack As String
         Ui.Run(Sub()
-                   Dim f As main_Renamed = Start()
+                   Dim f As main = Start()
                    Lay(f, f.Button1, 1, 1)
                    Lay(f, f.Button3, 2, 1)
                    Lay(f, f.Button2, 5, 3)
@@ -161,7 +161,7 @@ Public Class EditTests
     Sub RightDragLinksNeighbours()
         Dim linked As String = Nothing
         Ui.Run(Sub()
-                   Dim f As main_Renamed = Start()
+                   Dim f As main = Start()
                    Lay(f, f.Button1, 1, 1)
                    Mouse(f.Picture1, "Move", MouseButtons.None, Cell(1), Cell(1))
                    Hold(MouseButtons.Right, False)
@@ -180,7 +180,7 @@ Public Class EditTests
     Sub CutCopyPasteDeleteAndUndo()
         Dim none45, pasted, undone, off47, offKept, cut, deleted, many46 As String
         Ui.Run(Sub()
-                   Dim f As main_Renamed = Start()
+                   Dim f As main = Start()
                    Ui.AnswerBox(DialogResult.OK, Sub(s) none45 = s)
                    Key(f, Keys.Control Or Keys.X)
                    Lay(f, f.Button1, 1, 1)
@@ -232,7 +232,7 @@ Public Class EditTests
         Dim start, edited, saved, newAsked, reopened, refused, olderRefused, olderOpened, closeAsked, unsaved As String
         Dim stillOpen As Boolean
         Ui.Run(Sub()
-                   Dim f As main_Renamed = EditTests.Start()
+                   Dim f As main = EditTests.Start()
                    start = f.Text
                    Lay(f, f.Button5, 2, 3)
                    edited = f.Text
@@ -294,7 +294,7 @@ Public Class EditTests
         Dim hidden, shown4 As Boolean
         Dim laid As String = Nothing, ini As String = Nothing, again As String = Nothing
         Ui.Run(Sub()
-                   Dim f As main_Renamed = Start()
+                   Dim f As main = Start()
                    f.ComboBoxType.SelectedIndex = 5
                    width = f.Picture1.Width
                    hidden = f.Button12.Visible Or f.Button6.Visible Or Not f.Button5.Visible
@@ -324,7 +324,7 @@ Public Class EditTests
         Dim bar, wheel, sideways, auto, expBar, expWheel, expSideways As Integer
         Dim status As String = Nothing
         Ui.Run(Sub()
-                   Dim f As main_Renamed = Start()
+                   Dim f As main = Start()
                    Dim overW As Integer = f.Picture1.Width - f.Picture2.Width
                    f.HScroll1.Value = 500
                    Ui.Raise(f.HScroll1, "OnScroll", New ScrollEventArgs(ScrollEventType.ThumbTrack, 500))

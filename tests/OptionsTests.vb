@@ -4,7 +4,7 @@ Public Class OptionsTests
         Dim shownPort As Decimal
         Ui.Run(Sub()
                    Ui.WriteIni("COM1", "30", "30", "0", "0", "1", "1.50", "2.00", "5", "512")
-                   Dim f As main_Renamed = Ui.StartMain()
+                   Dim f As main = Ui.StartMain()
                    Ui.WhenShown(Of opt)(Sub(d)
                                             d.CheckBox_ComAuto.Checked = False
                                             d.NumericUpDown_Comport.Value = 7

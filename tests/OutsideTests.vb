@@ -3,7 +3,7 @@
 Public Class OutsideTests
     ''' <summary>The file name.log where a stand-in beside pblock.exe keeps its report.</summary>
     Private Shared Function LogOf(ByVal name As String) As String
-        Return Path.Combine(Path.GetDirectoryName(GetType(main_Renamed).Assembly.Location), name & ".log")
+        Return Path.Combine(Path.GetDirectoryName(GetType(main).Assembly.Location), name & ".log")
     End Function
 
     ''' <summary>The report of the stand-in name, once it is there.</summary>
@@ -24,7 +24,7 @@ Public Class OutsideTests
         Ui.Run(Sub()
                    Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
                    Ui.WriteIni("COM5", "30", "30", "0", "0", "0", "1.50", "2.00", "5", "512")
-                   Dim f As main_Renamed = Ui.StartMain()
+                   Dim f As main = Ui.StartMain()
                    Ui.AnswerBox(DialogResult.OK, Sub(s) Ui.AnswerBox(DialogResult.OK, Sub(t) closing = t))
                    f.mnu_FirmwareWrite.PerformClick()
                    writer = Report("r8c_writer_eng.exe")
@@ -40,7 +40,7 @@ Public Class OutsideTests
         File.Delete(LogOf("block_simulator_racer.exe"))
         Ui.Run(Sub()
                    Ui.WriteIni("COM1", "30", "30", "0", "0", "1", "1.50", "2.00", "5", "512")
-                   Dim f As main_Renamed = Ui.StartMain()
+                   Dim f As main = Ui.StartMain()
                    ' A start block at X=2 Y=0 pointing right to a block of kind 2 that points down to one of kind 4.
                    iType(2, 0) = 1 : iYes(2, 0) = 0
                    iType(3, 0) = 2 : iYes(3, 0) = 1
@@ -59,7 +59,7 @@ Public Class OutsideTests
         Dim list As String = Nothing
         File.Delete(LogOf("devmgmt.msc"))
         Ui.Run(Sub()
-                   Dim f As main_Renamed = Ui.StartMain()
+                   Dim f As main = Ui.StartMain()
                    f.mnu_OpenDevicemanager.PerformClick()
                    list = Report("devmgmt.msc")
                    f.Close()
@@ -75,14 +75,14 @@ Public Class OutsideTests
         Microsoft.Win32.Registry.LocalMachine.DeleteSubKey(key, False)
         Ui.Run(Sub()
                    Ui.AnswerBox(DialogResult.OK, Sub(s) box = s)
-                   Dim f As main_Renamed = pblock.My.MyProject.Forms.main_Renamed
+                   Dim f As main = pblock.My.MyProject.Forms.main
                    f.Show()
                    ran = Report("WScript.exe")
                    f.Close()
                End Sub)
         Assert.Contains("USB", box)
         ' Each script's path reaches the script host whole.
-        Dim dir As String = Path.GetDirectoryName(GetType(main_Renamed).Assembly.Location)
+        Dim dir As String = Path.GetDirectoryName(GetType(main).Assembly.Location)
         Assert.Contains(" ran " & dir & "\uac_run.vbs " & dir & "\autoInputKey.vbs:", ran)
         Using k As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(key)
             Assert.NotNull(k)
@@ -95,7 +95,7 @@ Public Class OutsideTests
         Dim pdf As String = ""
         Ui.Run(Sub()
                    Dim before As Date = Date.Now
-                   Dim f As main_Renamed = Ui.StartMain()
+                   Dim f As main = Ui.StartMain()
                    Ui.AnswerFile()
                    f.mnu_print.PerformClick()
                    ' cups-pdf writes the job into ~/PDF; it is done once the file ends with %%EOF.

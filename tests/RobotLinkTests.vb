@@ -77,7 +77,7 @@ End Class
 
 Module RobotUi
     ''' <summary>Pumps until the status bar's text contains part, or 15 s pass; returns the text.</summary>
-    Function WaitStatus(ByVal f As main_Renamed, ByVal part As String) As String
+    Function WaitStatus(ByVal f As main, ByVal part As String) As String
         Dim sw As Stopwatch = Stopwatch.StartNew()
         While Not f.ToolStripStatusLabel2.Text.Contains(part) AndAlso sw.ElapsedMilliseconds < 15000
             Ui.Pump(50)
@@ -100,7 +100,7 @@ Public Class LiveSensorTests
         Dim kept As Boolean
         Ui.Run(Sub()
                    Ui.WriteIni("COM1", "30", "30", "0", "0", "1", "1.50", "2.00", "1", "512")
-                   Dim f As main_Renamed
+                   Dim f As main
                    Using robot As New Robot(3, "sensors 100 45 7 0 12 30 99 5" & vbLf & "battery 4.8")
                        f = Ui.StartMain()
                        seen(0) = WaitStatus(f, "bit0")
@@ -135,7 +135,7 @@ Public Class ComPortTests
                    ' Body type 5 shows the voltage alone.
                    Ui.WriteIni("COM1", "30", "30", "0", "0", "1", "1.50", "2.00", "5", "512")
                    Using low As New Robot(3, "battery 4.1"), high As New Robot(7, "battery 4.6")
-                       Dim f As main_Renamed = Ui.StartMain()
+                       Dim f As main = Ui.StartMain()
                        seen(0) = WaitStatus(f, "V ")
                        Ui.WhenShown(Of opt)(Sub(d)
                                                 d.CheckBox_ComAuto.Checked = False
@@ -161,7 +161,7 @@ Public Class TransferTests
         Ui.Run(Sub()
                    Ui.WriteIni("COM1", "40", "35", "1", "1", "1", "1.45", "2.10", "3", "700")
                    Using robot As New Robot(3, "")
-                       Dim f As main_Renamed = Ui.StartMain()
+                       Dim f As main = Ui.StartMain()
                        ClearGrid()
                        ' No start block, and the motor's arrow points at an empty cell.
                        iType(0, 1) = DefSensor : iYes(0, 1) = 3 : NoTargets(0, 1) = 1 : iData1(0, 1) = &HF : iData2(0, 1) = 3
@@ -195,7 +195,7 @@ Public Class TransferTests
         Dim question As String = Nothing, failure As String = Nothing, notErased As String = Nothing
         Ui.Run(Sub()
                    Ui.WriteIni("COM1", "30", "30", "0", "0", "1", "1.50", "2.00", "0", "512")
-                   Dim f As main_Renamed = Ui.StartMain()
+                   Dim f As main = Ui.StartMain()
                    ClearGrid()
                    iType(0, 0) = DefStart : iYes(0, 0) = 2
                    Using silent As New Robot(3, "", silent:=True)
@@ -233,7 +233,7 @@ Public Class GetLogTests
         Ui.Run(Sub()
                    Ui.WriteIni("COM1", "30", "30", "0", "0", "1", "1.50", "2.00", "0", "512")
                    Using robot As New Robot(3, "log 10100101" & vbLf & "log 00001111")
-                       Dim f As main_Renamed = Ui.StartMain()
+                       Dim f As main = Ui.StartMain()
                        Ui.AnswerFile(csv)
                        f.mnu_logGet.PerformClick()
                        File.WriteAllText(robot.StateFile, "")

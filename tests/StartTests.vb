@@ -3,7 +3,7 @@ Public Class StartTests
     Sub StartOpensWindowWithIniBodyTypeAndPalette()
         Ui.Run(Sub()
                    Ui.WriteIni("COM1", "40", "35", "1", "0", "1", "1.50", "2.00", "3", "512")
-                   Dim f As main_Renamed = Ui.StartMain()
+                   Dim f As main = Ui.StartMain()
                    Assert.True(f.Visible)
                    Assert.StartsWith("pblock Ver.", f.Text)
                    Assert.Equal(3, f.ComboBoxType.SelectedIndex)

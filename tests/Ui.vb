@@ -20,19 +20,19 @@ Module Ui
 
     ''' <summary>The .ini that ini_open reads and ini_save writes.</summary>
     Function IniPath() As String
-        Return main_Renamed.GetSettingPath() & "\" & pblock.My.MyProject.Application.Info.AssemblyName & ".ini"
+        Return main.GetSettingPath() & "\" & pblock.My.MyProject.Application.Info.AssemblyName & ".ini"
     End Function
 
     ''' <summary>Writes the .ini fields in ini_save's order.</summary>
     Sub WriteIni(ByVal ParamArray fields() As String)
-        Directory.CreateDirectory(main_Renamed.GetSettingPath())
+        Directory.CreateDirectory(main.GetSettingPath())
         File.WriteAllText(IniPath(), """" & String.Join(""",""", fields) & """" & vbCrLf)
     End Sub
 
     ''' <summary>Opens the main window as the program's start does: its default instance, with the USB driver's key present.</summary>
-    Function StartMain() As main_Renamed
+    Function StartMain() As main
         Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SYSTEM\CurrentControlSet\Enum\FTDIBUS").Close()
-        Dim f As main_Renamed = pblock.My.MyProject.Forms.main_Renamed
+        Dim f As main = pblock.My.MyProject.Forms.main
         f.Show()
         Pump(300)
         Return f

@@ -1,4 +1,4 @@
-Partial Class main_Renamed
+Partial Class main
     Inherits System.Windows.Forms.Form
 
     'メモ: 以下のプロシージャは Windows フォーム デザイナーで必要です。
@@ -7,7 +7,7 @@ Partial Class main_Renamed
     <Global.System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(main_Renamed))
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(main))
         Me.CommonDialog1Open = New System.Windows.Forms.OpenFileDialog
         Me.CommonDialog1Save = New System.Windows.Forms.SaveFileDialog
         Me.Picture2 = New System.Windows.Forms.Panel
@@ -514,7 +514,7 @@ Partial Class main_Renamed
         resources.ApplyResources(Me.MainMenu1, "MainMenu1")
         Me.MainMenu1.Name = "MainMenu1"
         '
-        'main_Renamed
+        'main
         '
         resources.ApplyResources(Me, "$this")
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
@@ -554,7 +554,7 @@ Partial Class main_Renamed
         Me.Controls.Add(Me.Label_MaxPwm)
         Me.Cursor = System.Windows.Forms.Cursors.Default
         Me.KeyPreview = True
-        Me.Name = "main_Renamed"
+        Me.Name = "main"
         Me.Picture2.ResumeLayout(False)
         Me.Picture2.PerformLayout()
         CType(Me.Picture3, System.ComponentModel.ISupportInitialize).EndInit()

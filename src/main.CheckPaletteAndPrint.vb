@@ -4,7 +4,7 @@ Imports System.Drawing.Printing
 
 Imports System.Drawing.Drawing2D
 
-Partial Public Class main_Renamed
+Partial Public Class main
 	Inherits System.Windows.Forms.Form
 	'**************************************************************
 	' ﾓｼﾞｭｰﾙ変数の定義(保存せず)

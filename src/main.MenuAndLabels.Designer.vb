@@ -1,4 +1,4 @@
-Partial Class main_Renamed
+Partial Class main
     Inherits System.Windows.Forms.Form
 
     Public WithEvents Label_Line As System.Windows.Forms.Label

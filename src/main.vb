@@ -10,7 +10,7 @@ Imports System.Drawing.Printing
 Imports System.Drawing.Drawing2D
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Public Class main_Renamed
+Partial Public Class main
     Inherits System.Windows.Forms.Form
 
 #Region "変数"

@@ -4,7 +4,7 @@ Imports System.IO
 Imports System.IO.Ports
 Imports System.Drawing.Printing
 
-Partial Public Class main_Renamed
+Partial Public Class main
     Inherits System.Windows.Forms.Form
 
     ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
@@ -506,7 +506,7 @@ Partial Public Class main_Renamed
     ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
     'キー機能
     ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
-    Private Sub main_Renamed_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub main_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Dim ix, iy As Integer
 
         ' Any key except Space or a Ctrl combination cancels a rectangle selection; during an icon
@@ -569,7 +569,7 @@ Partial Public Class main_Renamed
         End Select
     End Sub
 
-    Private Sub main_Renamed_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
+    Private Sub main_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
         If e.KeyCode = Keys.Space Then
             iScrollState = 0
         End If

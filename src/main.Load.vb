@@ -1,6 +1,6 @@
 Imports System.Runtime.InteropServices
 Imports Microsoft.Win32
-Partial Public Class main_Renamed
+Partial Public Class main
     Inherits System.Windows.Forms.Form
 
     '******************************************

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-Partial Public Class main_Renamed
+Partial Public Class main
     Inherits System.Windows.Forms.Form
 
 

@@ -1,6 +1,6 @@
 Imports System.IO
 
-Partial Public Class main_Renamed
+Partial Public Class main
     Inherits System.Windows.Forms.Form
 
     Public Delegate Sub DataDelegate(ByVal sdata As String)

@@ -1,4 +1,4 @@
-Partial Public Class main_Renamed
+Partial Public Class main
     Inherits System.Windows.Forms.Form
 
     Private Sub Picture1_MouseDown(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles Picture1.MouseDown

@@ -5,7 +5,7 @@ Imports System.Drawing
 Imports System.Windows.Forms
 Imports Microsoft.Win32
 
-Partial Public Class main_Renamed
+Partial Public Class main
     Inherits System.Windows.Forms.Form
 
 #Region "Event Procedure"
@@ -242,7 +242,7 @@ Partial Public Class main_Renamed
     End Sub
 
     '初期表示
-    Private Sub main_Renamed_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub main_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Shown
         Dim i As Integer
         'short wait
         For i = 0 To 50000 - 1
@@ -256,7 +256,7 @@ Partial Public Class main_Renamed
     End Sub
 
     'FormClosing
-    Private Sub main_Renamed_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub main_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim result As Integer
 
         'wait
