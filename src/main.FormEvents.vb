@@ -411,7 +411,7 @@ Partial Public Class main
                 start.ShowDialog()
             Case 2
                 'nop
-                BlockEditForm.ShowDialog()
+                NopForm.ShowDialog()
             Case 3
                 'label
                 label.ShowDialog()
@@ -435,7 +435,7 @@ Partial Public Class main
                 timersleep.ShowDialog()
             Case 10
                 'beep
-                BlockEditorDialog.ShowDialog()
+                BeepForm.ShowDialog()
             Case 11
                 'microsw
                 microsw.ShowDialog()

@@ -49,7 +49,7 @@ Public Class DialogTests
 
     <Fact>
     Sub NopSetsDirection()
-        Dim cells = Edit(Of BlockEditForm)("0", {({2, 0, 1, 0, 0})},
+        Dim cells = Edit(Of NopForm)("0", {({2, 0, 1, 0, 0})},
             Sub(d)
                 d.ComboYes.SelectedIndex = 1
                 d.CommandOk.PerformClick()
@@ -139,7 +139,7 @@ Public Class DialogTests
 
     <Fact>
     Sub BeepSetsNote()
-        Dim cells = Edit(Of BlockEditorDialog)("0", {({10, 0, 0, 0, 0})},
+        Dim cells = Edit(Of BeepForm)("0", {({10, 0, 0, 0, 0})},
             Sub(d)
                 d.ComboOnnkai.SelectedIndex = 49
                 d.CommandOk.PerformClick()

@@ -1,11 +1,11 @@
-Public Class BlockEditorDialog
+Public Class BeepForm
     Dim iSubType As Integer
     Dim iSubYes As Integer
     Dim iSubNo As Integer
     Dim iSubData1 As Integer
     Dim iSubData2 As Integer
 
-    Private Sub ComboLabel_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboOnnkai.SelectedIndexChanged
+    Private Sub ComboOnnkai_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboOnnkai.SelectedIndexChanged
         iSubData1 = ComboOnnkai.SelectedIndex
         Picture1.Invalidate()
     End Sub
@@ -32,14 +32,14 @@ Public Class BlockEditorDialog
     ''' Activated fires after Load and again on each refocus. A stored index outside the list range
     ''' throws here.
     ''' </summary>
-    Private Sub label_Activated(sender As Object, e As EventArgs) Handles Me.Activated
+    Private Sub BeepForm_Activated(sender As Object, e As EventArgs) Handles Me.Activated
         Text = "X=" & iX & " Y=" & iY
         ComboOnnkai.SelectedIndex = iSubData1
         ComboYes.SelectedIndex = iSubYes
         Picture1.Invalidate()
     End Sub
 
-    Private Sub label_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+    Private Sub BeepForm_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Icon = New System.Drawing.Icon(My.Application.Info.DirectoryPath & sIconFilename)
         Dim combTableY As New DataTable("combTableY")
         Dim combTableO As New DataTable("combTableO")

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class BlockEditForm
+Partial Class NopForm
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.
@@ -26,7 +26,7 @@ Partial Class BlockEditForm
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(BlockEditForm))
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(NopForm))
         Me.Picture1 = New System.Windows.Forms.PictureBox()
         Me.CommandCancel = New System.Windows.Forms.Button()
         Me.CommandOk = New System.Windows.Forms.Button()
@@ -79,7 +79,7 @@ Partial Class BlockEditForm
         resources.ApplyResources(Me.LabelYes, "LabelYes")
         Me.LabelYes.Name = "LabelYes"
         '
-        'BlockEditForm
+        'NopForm
         '
         resources.ApplyResources(Me, "$this")
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
@@ -93,7 +93,7 @@ Partial Class BlockEditForm
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.MinimizeBox = False
-        Me.Name = "BlockEditForm"
+        Me.Name = "NopForm"
         CType(Me.Picture1, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()

@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-Partial Public Class BlockEditForm
+Partial Public Class NopForm
 	Inherits System.Windows.Forms.Form
 	Private iSubType As Integer
 	Private iSubYes As Integer
@@ -32,7 +32,7 @@ Partial Public Class BlockEditForm
 		Me.Close()
 	End Sub
 	
-	Private Sub BlockEditForm_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+	Private Sub NopForm_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
 		Me.Text = "X=" & iX & " Y=" & iY
 		
 		' Load has already filled iSubYes. It must be 0 to 3 to match the four rows, or this
@@ -42,7 +42,7 @@ Partial Public Class BlockEditForm
 		Picture1.Invalidate()
 	End Sub
 	
-	Private Sub BlockEditForm_Load(ByVal sender As Object, ByVal eventSender As System.EventArgs) Handles MyBase.Load
+	Private Sub NopForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 		Icon = New System.Drawing.Icon(My.Application.Info.DirectoryPath & sIconFilename)
 		

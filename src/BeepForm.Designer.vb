@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class BlockEditorDialog
+Partial Class BeepForm
     Inherits System.Windows.Forms.Form
 #Region "Windows フォーム デザイナで生成されたコード "
 
@@ -29,7 +29,7 @@ Partial Class BlockEditorDialog
     'コード エディタを使って変更しないでください。
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(BlockEditorDialog))
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(BeepForm))
         Me.Picture1 = New System.Windows.Forms.PictureBox()
         Me.ComboOnnkai = New System.Windows.Forms.ComboBox()
         Me.CommandCancel = New System.Windows.Forms.Button()
@@ -102,7 +102,7 @@ Partial Class BlockEditorDialog
         resources.ApplyResources(Me.LabelYes, "LabelYes")
         Me.LabelYes.Name = "LabelYes"
         '
-        'BlockEditorDialog
+        'BeepForm
         '
         resources.ApplyResources(Me, "$this")
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
@@ -116,7 +116,7 @@ Partial Class BlockEditorDialog
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.MinimizeBox = False
-        Me.Name = "BlockEditorDialog"
+        Me.Name = "BeepForm"
         CType(Me.Picture1, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()
