@@ -20,7 +20,7 @@ Public Class BeepForm
         ' never edits them.
         iType(iX, iY) = iSubType
         iYes(iX, iY) = iSubYes
-        NoTargets(iX, iY) = iSubNo
+        iNo(iX, iY) = iSubNo
         iData1(iX, iY) = iSubData1
         iData2(iX, iY) = iSubData2
         Me.Close()
@@ -130,7 +130,7 @@ Public Class BeepForm
         Else
             iSubType = iType(iX, iY)
             iSubYes = iYes(iX, iY)
-            iSubNo = NoTargets(iX, iY)
+            iSubNo = iNo(iX, iY)
             iSubData1 = iData1(iX, iY)
             iSubData2 = iData2(iX, iY)
         End If

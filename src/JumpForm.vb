@@ -20,7 +20,7 @@ Public Class JumpForm
     Private Sub CommandOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CommandOk.Click
         iType(iX, iY) = iSubType
         iYes(iX, iY) = iSubYes
-        NoTargets(iX, iY) = iSubNo
+        iNo(iX, iY) = iSubNo
         iData1(iX, iY) = iSubData1
         iData2(iX, iY) = iSubData2
         Me.Close()
@@ -78,7 +78,7 @@ Public Class JumpForm
         Else
             iSubType = iType(iX, iY)
             iSubYes = iYes(iX, iY)
-            iSubNo = NoTargets(iX, iY)
+            iSubNo = iNo(iX, iY)
             iSubData1 = iData1(iX, iY)
             iSubData2 = iData2(iX, iY)
         End If

@@ -21,7 +21,7 @@ Public Class LedEditForm
         ' The grid is written only here, so Cancel leaves the cell unchanged.
         iType(iX, iY) = iSubType
         iYes(iX, iY) = iSubYes
-        NoTargets(iX, iY) = iSubNo
+        iNo(iX, iY) = iSubNo
         iData1(iX, iY) = iSubData1
         iData2(iX, iY) = iSubData2
         Me.Close()
@@ -104,7 +104,7 @@ Public Class LedEditForm
         Else
             iSubType = iType(iX, iY)
             iSubYes = iYes(iX, iY)
-            iSubNo = NoTargets(iX, iY)
+            iSubNo = iNo(iX, iY)
             iSubData1 = iData1(iX, iY)
             iSubData2 = iData2(iX, iY)
         End If

@@ -79,7 +79,7 @@ Module Module1
     ''' </summary>
     Public iType(20, 20) As Integer
     Public iYes(20, 20) As Integer
-    Public NoTargets(20, 20) As Integer
+    Public iNo(20, 20) As Integer
     Public iData1(20, 20) As Integer
     Public iData2(20, 20) As Integer
     Public iSel(20, 20) As Integer

@@ -20,7 +20,7 @@ Partial Public Class NopForm
 		' Only OK writes the cell, and it writes all five arrays together.
 		iType(iX, iY) = iSubType
 		iYes(iX, iY) = iSubYes
-		NoTargets(iX, iY) = iSubNo
+		iNo(iX, iY) = iSubNo
 		
 		iData1(iX, iY) = iSubData1
 		iData2(iX, iY) = iSubData2
@@ -75,7 +75,7 @@ Partial Public Class NopForm
 		Else
 			iSubType = iType(iX, iY)
 			iSubYes = iYes(iX, iY)
-			iSubNo = NoTargets(iX, iY)
+			iSubNo = iNo(iX, iY)
 			iSubData1 = iData1(iX, iY)
 			iSubData2 = iData2(iX, iY)
 		End If

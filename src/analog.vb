@@ -217,7 +217,7 @@ Public Class analog
         ' was.
         iType(iX, iY) = iSubType
         iYes(iX, iY) = iSubYes
-        NoTargets(iX, iY) = iSubNo
+        iNo(iX, iY) = iSubNo
         iData1(iX, iY) = iSubData1
         iData2(iX, iY) = iSubData2
 
@@ -486,7 +486,7 @@ Public Class analog
         Else
             iSubType = iType(iX, iY)
             iSubYes = iYes(iX, iY)
-            iSubNo = NoTargets(iX, iY)
+            iSubNo = iNo(iX, iY)
             ' Copied after the combos are bound, because binding fires the compare handlers, which
             ' change iSubData1 and iSubData2.
             iSubData1 = iData1(iX, iY)

@@ -35,7 +35,7 @@ Public Class dipsw
         ' The cell changes only on OK. Cancel drops all edits.
         iType(iX, iY) = iSubType
         iYes(iX, iY) = iSubYes
-        NoTargets(iX, iY) = iSubNo
+        iNo(iX, iY) = iSubNo
         iData1(iX, iY) = iSubData1
         iData2(iX, iY) = iSubData2
         Me.Close()
@@ -122,7 +122,7 @@ Public Class dipsw
         Else
             iSubType = iType(iX, iY)
             iSubYes = iYes(iX, iY)
-            iSubNo = NoTargets(iX, iY)
+            iSubNo = iNo(iX, iY)
             iSubData1 = iData1(iX, iY)    'Data1
             iSubData2 = iData2(iX, iY)    'Data2
         End If

@@ -72,28 +72,28 @@ Partial Public Class main
                 End If
             End If
             ' Second pass: neighbours of type 5, 8, 15, DefMouseIconDrag or DefMouseIconDrop that
-            ' lead here through their NoTargets direction. The same bit is set with Or, so a side
+            ' lead here through their iNo direction. The same bit is set with Or, so a side
             ' reached by both passes is counted once.
             If x > 0 Then
-                If (iType(x - 1, y) = 5 Or iType(x - 1, y) = 8 Or iType(x - 1, y) = DefMouseIconDrag Or iType(x - 1, y) = DefMouseIconDrop Or iType(x - 1, y) = 15) And NoTargets(x - 1, y) = 0 Then
+                If (iType(x - 1, y) = 5 Or iType(x - 1, y) = 8 Or iType(x - 1, y) = DefMouseIconDrag Or iType(x - 1, y) = DefMouseIconDrop Or iType(x - 1, y) = 15) And iNo(x - 1, y) = 0 Then
                     g.DrawImage(bLine(2), DefArrowSizeX + x * (DefBlockSizeX + DefArrowSizeX), DefArrowSizeY + y * (DefBlockSizeY + DefArrowSizeY))
                     lineline = lineline Or 8
                 End If
             End If
             If x < 20 Then
-                If (iType(x + 1, y) = 5 Or iType(x + 1, y) = 8 Or iType(x + 1, y) = DefMouseIconDrag Or iType(x + 1, y) = DefMouseIconDrop Or iType(x + 1, y) = 15) And NoTargets(x + 1, y) = 2 Then
+                If (iType(x + 1, y) = 5 Or iType(x + 1, y) = 8 Or iType(x + 1, y) = DefMouseIconDrag Or iType(x + 1, y) = DefMouseIconDrop Or iType(x + 1, y) = 15) And iNo(x + 1, y) = 2 Then
                     g.DrawImage(bLine(0), DefArrowSizeX + x * (DefBlockSizeX + DefArrowSizeX), DefArrowSizeY + y * (DefBlockSizeY + DefArrowSizeY))
                     lineline = lineline Or 4
                 End If
             End If
             If y > 0 Then
-                If (iType(x, y - 1) = 5 Or iType(x, y - 1) = 8 Or iType(x, y - 1) = DefMouseIconDrag Or iType(x, y - 1) = DefMouseIconDrop Or iType(x, y - 1) = 15) And NoTargets(x, y - 1) = 1 Then
+                If (iType(x, y - 1) = 5 Or iType(x, y - 1) = 8 Or iType(x, y - 1) = DefMouseIconDrag Or iType(x, y - 1) = DefMouseIconDrop Or iType(x, y - 1) = 15) And iNo(x, y - 1) = 1 Then
                     g.DrawImage(bLine(3), DefArrowSizeX + x * (DefBlockSizeX + DefArrowSizeX), DefArrowSizeY + y * (DefBlockSizeY + DefArrowSizeY))
                     lineline = lineline Or 2
                 End If
             End If
             If y < 20 Then
-                If (iType(x, y + 1) = 5 Or iType(x, y + 1) = 8 Or iType(x, y + 1) = DefMouseIconDrag Or iType(x, y + 1) = DefMouseIconDrop Or iType(x, y + 1) = 15) And NoTargets(x, y + 1) = 3 Then
+                If (iType(x, y + 1) = 5 Or iType(x, y + 1) = 8 Or iType(x, y + 1) = DefMouseIconDrag Or iType(x, y + 1) = DefMouseIconDrop Or iType(x, y + 1) = 15) And iNo(x, y + 1) = 3 Then
                     g.DrawImage(bLine(1), DefArrowSizeX + x * (DefBlockSizeX + DefArrowSizeX), DefArrowSizeY + y * (DefBlockSizeY + DefArrowSizeY))
                     lineline = lineline Or 1
                 End If

@@ -57,7 +57,7 @@ Partial Public Class main
             For ix = 0 To 19
                 iType(ix, iy) = 0
                 iYes(ix, iy) = 0
-                NoTargets(ix, iy) = 0
+                iNo(ix, iy) = 0
                 iData1(ix, iy) = 0
                 iData2(ix, iy) = 0
                 iSel(ix, iy) = 0
@@ -129,7 +129,7 @@ Partial Public Class main
             If 0 <= ix And ix < 20 And 0 <= iy And iy < 20 Then
                 iType(ix, iy) = read_iType
                 iYes(ix, iy) = read_iYes
-                NoTargets(ix, iy) = read_iNo
+                iNo(ix, iy) = read_iNo
                 iData1(ix, iy) = read_iData1
                 iData2(ix, iy) = read_iData2
             End If
@@ -166,7 +166,7 @@ Partial Public Class main
             WriteLine(1, My.Application.Info.Version.Major, My.Application.Info.Version.Minor)
             For iy = 0 To 19
                 For ix = 0 To 19
-                    WriteLine(1, ix, iy, iType(ix, iy), iYes(ix, iy), NoTargets(ix, iy), iData1(ix, iy), iData2(ix, iy))
+                    WriteLine(1, ix, iy, iType(ix, iy), iYes(ix, iy), iNo(ix, iy), iData1(ix, iy), iData2(ix, iy))
                 Next ix
             Next iy
         Catch

@@ -137,7 +137,7 @@ Partial Public Class main
 									If iYes(i + 1, j) = (2) Then
 										tempi2 = 2
 									End If
-									If NoTargets(i + 1, j) = (2) Then
+									If iNo(i + 1, j) = (2) Then
 										tempi2 = 2
 									End If
 							End Select
@@ -154,7 +154,7 @@ Partial Public Class main
 									If iYes(i, j + 1) = (3) Then
 										tempi2 = 2
 									End If
-									If NoTargets(i, j + 1) = (3) Then
+									If iNo(i, j + 1) = (3) Then
 										tempi2 = 2
 									End If
 							End Select
@@ -171,7 +171,7 @@ Partial Public Class main
 									If iYes(i - 1, j) = (0) Then
 										tempi2 = 2
 									End If
-									If NoTargets(i - 1, j) = (0) Then
+									If iNo(i - 1, j) = (0) Then
 										tempi2 = 2
 									End If
 							End Select
@@ -188,7 +188,7 @@ Partial Public Class main
 									If iYes(i, j - 1) = (1) Then
 										tempi2 = 2
 									End If
-									If NoTargets(i, j - 1) = (1) Then
+									If iNo(i, j - 1) = (1) Then
 										tempi2 = 2
 									End If
 							End Select
@@ -278,7 +278,7 @@ Partial Public Class main
 									tempi2 = tempi2 + 1
 								End If
 						End Select
-						Select Case NoTargets(i, j)
+						Select Case iNo(i, j)
 							Case 0 ' 右
 								If i < 19 Then
 									If iType(i + 1, j) <> 0 Then
@@ -639,7 +639,7 @@ Partial Public Class main
 				Next j
 				iType(iX, iY) = iMoveType(0, 0)
 				iYes(iX, iY) = iMoveYes(0, 0)
-				NoTargets(iX, iY) = iMoveNo(0, 0)
+				iNo(iX, iY) = iMoveNo(0, 0)
 				iData1(iX, iY) = iMoveData1(0, 0)
 				iData2(iX, iY) = iMoveData2(0, 0)
 				' CInt(True) is -1, so the selected cell stores -1, not 1.

@@ -37,7 +37,7 @@ Partial Public Class main
                 ' Cells beyond the 20×20 grid on edge pages stay blank. Blocks are drawn at
                 ' page-local positions ixx, iyy.
                 If (0 <= ixx + (iPageX - 1) * ix) And (ixx + (iPageX - 1) * ix < 20) And (0 <= iyy + (iPageY - 1) * iy) And (iyy + (iPageY - 1) * iy < 20) Then
-                    block_change(e.Graphics, ixx, iyy, iType(ixx + (iPageX - 1) * ix, iyy + (iPageY - 1) * iy), iYes(ixx + (iPageX - 1) * ix, iyy + (iPageY - 1) * iy), NoTargets(ixx + (iPageX - 1) * ix, iyy + (iPageY - 1) * iy), iData1(ixx + (iPageX - 1) * ix, iyy + (iPageY - 1) * iy), iData2(ixx + (iPageX - 1) * ix, iyy + (iPageY - 1) * iy), iSel(ixx + (iPageX - 1) * ix, iyy + (iPageY - 1) * iy) <> 0)
+                    block_change(e.Graphics, ixx, iyy, iType(ixx + (iPageX - 1) * ix, iyy + (iPageY - 1) * iy), iYes(ixx + (iPageX - 1) * ix, iyy + (iPageY - 1) * iy), iNo(ixx + (iPageX - 1) * ix, iyy + (iPageY - 1) * iy), iData1(ixx + (iPageX - 1) * ix, iyy + (iPageY - 1) * iy), iData2(ixx + (iPageX - 1) * ix, iyy + (iPageY - 1) * iy), iSel(ixx + (iPageX - 1) * ix, iyy + (iPageY - 1) * iy) <> 0)
                 End If
             Next ixx
         Next iyy
@@ -117,14 +117,14 @@ Partial Public Class main
                 If iSel(iClipX1 + ix, iClipY1 + iy) = -1 Then
                     iClipType(ix, iy) = iType(iClipX1 + ix, iClipY1 + iy)
                     iClipYes(ix, iy) = iYes(iClipX1 + ix, iClipY1 + iy)
-                    iClipNo(ix, iy) = NoTargets(iClipX1 + ix, iClipY1 + iy)
+                    iClipNo(ix, iy) = iNo(iClipX1 + ix, iClipY1 + iy)
                     iClipData1(ix, iy) = iData1(iClipX1 + ix, iClipY1 + iy)
                     iClipData2(ix, iy) = iData2(iClipX1 + ix, iClipY1 + iy)
                     ' iClipSel keeps -1, so pasted blocks come out selected.
                     iClipSel(ix, iy) = iSel(iClipX1 + ix, iClipY1 + iy)
                     iType(iClipX1 + ix, iClipY1 + iy) = 0
                     iYes(iClipX1 + ix, iClipY1 + iy) = 0
-                    NoTargets(iClipX1 + ix, iClipY1 + iy) = 0
+                    iNo(iClipX1 + ix, iClipY1 + iy) = 0
                     iData1(iClipX1 + ix, iClipY1 + iy) = 0
                     iData2(iClipX1 + ix, iClipY1 + iy) = 0
                     iSel(iClipX1 + ix, iClipY1 + iy) = 0
@@ -177,7 +177,7 @@ Partial Public Class main
                 If iSel(iClipX1 + ix, iClipY1 + iy) = -1 Then
                     iClipType(ix, iy) = iType(iClipX1 + ix, iClipY1 + iy)
                     iClipYes(ix, iy) = iYes(iClipX1 + ix, iClipY1 + iy)
-                    iClipNo(ix, iy) = NoTargets(iClipX1 + ix, iClipY1 + iy)
+                    iClipNo(ix, iy) = iNo(iClipX1 + ix, iClipY1 + iy)
                     iClipData1(ix, iy) = iData1(iClipX1 + ix, iClipY1 + iy)
                     iClipData2(ix, iy) = iData2(iClipX1 + ix, iClipY1 + iy)
                     iClipSel(ix, iy) = iSel(iClipX1 + ix, iClipY1 + iy)
@@ -263,7 +263,7 @@ Partial Public Class main
                     If 0 <= iAx + ix And iAx + ix < 20 And 0 <= iAy + iy And iAy + iy < 20 Then
                         iType(iAx + ix, iAy + iy) = iClipType(ix, iy)
                         iYes(iAx + ix, iAy + iy) = iClipYes(ix, iy)
-                        NoTargets(iAx + ix, iAy + iy) = iClipNo(ix, iy)
+                        iNo(iAx + ix, iAy + iy) = iClipNo(ix, iy)
                         iData1(iAx + ix, iAy + iy) = iClipData1(ix, iy)
                         iData2(iAx + ix, iAy + iy) = iClipData2(ix, iy)
                         iSel(iAx + ix, iAy + iy) = iClipSel(ix, iy)
@@ -313,7 +313,7 @@ Partial Public Class main
                 If iSel(iSx1 + ix, iSy1 + iy) = -1 Then
                     iType(iSx1 + ix, iSy1 + iy) = 0
                     iYes(iSx1 + ix, iSy1 + iy) = 0
-                    NoTargets(iSx1 + ix, iSy1 + iy) = 0
+                    iNo(iSx1 + ix, iSy1 + iy) = 0
                     iData1(iSx1 + ix, iSy1 + iy) = 0
                     iData2(iSx1 + ix, iSy1 + iy) = 0
                     iSel(iSx1 + ix, iSy1 + iy) = 0
@@ -521,7 +521,7 @@ Partial Public Class main
                     For ix = 0 To iMoveSizeX - 1
                         iType(iMoveX1 + ix, iMoveY1 + iy) = iMoveType(ix, iy)
                         iYes(iMoveX1 + ix, iMoveY1 + iy) = iMoveYes(ix, iy)
-                        NoTargets(iMoveX1 + ix, iMoveY1 + iy) = iMoveNo(ix, iy)
+                        iNo(iMoveX1 + ix, iMoveY1 + iy) = iMoveNo(ix, iy)
                         iData1(iMoveX1 + ix, iMoveY1 + iy) = iMoveData1(ix, iy)
                         iData2(iMoveX1 + ix, iMoveY1 + iy) = iMoveData2(ix, iy)
                         iSel(iMoveX1 + ix, iMoveY1 + iy) = iMoveSel(ix, iy)

@@ -48,7 +48,7 @@ Partial Public Class main
                     For i = 0 To iMoveSizeX - 1
                         iType(iMoveX1 + i, iMoveY1 + j) = iMoveType(i, j)
                         iYes(iMoveX1 + i, iMoveY1 + j) = iMoveYes(i, j)
-                        NoTargets(iMoveX1 + i, iMoveY1 + j) = iMoveNo(i, j)
+                        iNo(iMoveX1 + i, iMoveY1 + j) = iMoveNo(i, j)
                         iData1(iMoveX1 + i, iMoveY1 + j) = iMoveData1(i, j)
                         iData2(iMoveX1 + i, iMoveY1 + j) = iMoveData2(i, j)
                         iSel(iMoveX1 + i, iMoveY1 + j) = iMoveSel(i, j)
@@ -156,7 +156,7 @@ Partial Public Class main
                         For i = 0 To iMoveSizeX - 1
                             iType(iMoveX1 + i, iMoveY1 + j) = iMoveType(i, j)
                             iYes(iMoveX1 + i, iMoveY1 + j) = iMoveYes(i, j)
-                            NoTargets(iMoveX1 + i, iMoveY1 + j) = iMoveNo(i, j)
+                            iNo(iMoveX1 + i, iMoveY1 + j) = iMoveNo(i, j)
                             iData1(iMoveX1 + i, iMoveY1 + j) = iMoveData1(i, j)
                             iData2(iMoveX1 + i, iMoveY1 + j) = iMoveData2(i, j)
                             iSel(iMoveX1 + i, iMoveY1 + j) = iMoveSel(i, j)
@@ -178,7 +178,7 @@ Partial Public Class main
                             If 0 <= _mouseUpCellX + (iMoveX1 - iDownX) + i And _mouseUpCellX + (iMoveX1 - iDownX) + i < 20 And 0 <= _mouseUpCellY + (iMoveY1 - iDownY) + j And _mouseUpCellY + (iMoveY1 - iDownY) + j < 20 Then
                                 iType(_mouseUpCellX + (iMoveX1 - iDownX) + i, _mouseUpCellY + (iMoveY1 - iDownY) + j) = iMoveType(i, j)
                                 iYes(_mouseUpCellX + (iMoveX1 - iDownX) + i, _mouseUpCellY + (iMoveY1 - iDownY) + j) = iMoveYes(i, j)
-                                NoTargets(_mouseUpCellX + (iMoveX1 - iDownX) + i, _mouseUpCellY + (iMoveY1 - iDownY) + j) = iMoveNo(i, j)
+                                iNo(_mouseUpCellX + (iMoveX1 - iDownX) + i, _mouseUpCellY + (iMoveY1 - iDownY) + j) = iMoveNo(i, j)
                                 iData1(_mouseUpCellX + (iMoveX1 - iDownX) + i, _mouseUpCellY + (iMoveY1 - iDownY) + j) = iMoveData1(i, j)
                                 iData2(_mouseUpCellX + (iMoveX1 - iDownX) + i, _mouseUpCellY + (iMoveY1 - iDownY) + j) = iMoveData2(i, j)
                                 iSel(_mouseUpCellX + (iMoveX1 - iDownX) + i, _mouseUpCellY + (iMoveY1 - iDownY) + j) = iMoveSel(i, j)

@@ -81,7 +81,7 @@ Partial Public Class main
                 iClipSizeX = 1
                 iClipSizeY = 1
                 iClipType(0, 0) = iType(iX2, iY2)
-                iClipNo(0, 0) = NoTargets(iX2, iY2)
+                iClipNo(0, 0) = iNo(iX2, iY2)
                 iClipData1(0, 0) = iData1(iX2, iY2)
                 iClipData2(0, 0) = iData2(iX2, iY2)
                 iClipSel(0, 0) = False
@@ -192,13 +192,13 @@ Partial Public Class main
                         If iSel(iMoveX1 + mx, iMoveY1 + my) = -1 Then
                             iMoveType(mx, my) = iType(iMoveX1 + mx, iMoveY1 + my)
                             iMoveYes(mx, my) = iYes(iMoveX1 + mx, iMoveY1 + my)
-                            iMoveNo(mx, my) = NoTargets(iMoveX1 + mx, iMoveY1 + my)
+                            iMoveNo(mx, my) = iNo(iMoveX1 + mx, iMoveY1 + my)
                             iMoveData1(mx, my) = iData1(iMoveX1 + mx, iMoveY1 + my)
                             iMoveData2(mx, my) = iData2(iMoveX1 + mx, iMoveY1 + my)
                             iMoveSel(mx, my) = iSel(iMoveX1 + mx, iMoveY1 + my)
                             iType(iMoveX1 + mx, iMoveY1 + my) = 0
                             iYes(iMoveX1 + mx, iMoveY1 + my) = 0
-                            NoTargets(iMoveX1 + mx, iMoveY1 + my) = 0
+                            iNo(iMoveX1 + mx, iMoveY1 + my) = 0
                             iData1(iMoveX1 + mx, iMoveY1 + my) = 0
                             iData2(iMoveX1 + mx, iMoveY1 + my) = 0
                             iSel(iMoveX1 + mx, iMoveY1 + my) = 0
@@ -342,7 +342,7 @@ Partial Public Class main
         TitleShow()
         For my = 0 To 19
             For mx = 0 To 19
-                block_change(e.Graphics, mx, my, iType(mx, my), iYes(mx, my), NoTargets(mx, my), iData1(mx, my), iData2(mx, my), iSel(mx, my) <> 0)
+                block_change(e.Graphics, mx, my, iType(mx, my), iYes(mx, my), iNo(mx, my), iData1(mx, my), iData2(mx, my), iSel(mx, my) <> 0)
             Next
         Next
 

@@ -599,7 +599,7 @@ Aa:
                 Case 0
                     st = 0
                 Case 5, 8, 11, 12, 15
-                    If (iYes(x, y - 1) = 1 Or NoTargets(x, y - 1) = 1) Then st = 1
+                    If (iYes(x, y - 1) = 1 Or iNo(x, y - 1) = 1) Then st = 1
                 Case Else
                     If (iYes(x, y - 1) = 1) Then st = 1
             End Select
@@ -611,7 +611,7 @@ Aa:
                 Case 0
                     st = 0
                 Case 5, 8, 11, 12, 15
-                    If (iYes(x, y + 1) = 3 Or NoTargets(x, y + 1) = 3) Then st = 1
+                    If (iYes(x, y + 1) = 3 Or iNo(x, y + 1) = 3) Then st = 1
                 Case Else
                     If (iYes(x, y + 1) = 3) Then st = 1
             End Select
@@ -623,7 +623,7 @@ Aa:
                 Case 0
                     st = 0
                 Case 5, 8, 11, 12, 15
-                    If (iYes(x - 1, y) = 0 Or NoTargets(x - 1, y) = 0) Then st = 1
+                    If (iYes(x - 1, y) = 0 Or iNo(x - 1, y) = 0) Then st = 1
                 Case Else
                     If (iYes(x - 1, y) = 0) Then st = 1
             End Select
@@ -635,7 +635,7 @@ Aa:
                 Case 0
                     st = 0
                 Case 5, 8, 11, 12, 15
-                    If (iYes(x + 1, y) = 2 Or NoTargets(x + 1, y) = 2) Then st = 1
+                    If (iYes(x + 1, y) = 2 Or iNo(x + 1, y) = 2) Then st = 1
                 Case Else
                     If (iYes(x + 1, y) = 2) Then st = 1
             End Select
@@ -679,7 +679,7 @@ Aa:
             For x = 0 To 19
                 iCtrlZType(x, y) = iType(x, y)
                 iCtrlZYes(x, y) = iYes(x, y)
-                iCtrlZNo(x, y) = NoTargets(x, y)
+                iCtrlZNo(x, y) = iNo(x, y)
                 iCtrlZData1(x, y) = iData1(x, y)
                 iCtrlZData2(x, y) = iData2(x, y)
                 iCtrlZSel(x, y) = iSel(x, y)
@@ -693,7 +693,7 @@ Aa:
             For x = 0 To 19
                 iCtrlZ2Type(x, y) = iType(x, y)
                 iCtrlZ2Yes(x, y) = iYes(x, y)
-                iCtrlZ2No(x, y) = NoTargets(x, y)
+                iCtrlZ2No(x, y) = iNo(x, y)
                 iCtrlZ2Data1(x, y) = iData1(x, y)
                 iCtrlZ2Data2(x, y) = iData2(x, y)
                 iCtrlZ2Sel(x, y) = iSel(x, y)
@@ -725,7 +725,7 @@ Aa:
             For x = 0 To 19
                 iType(x, y) = iCtrlZType(x, y)
                 iYes(x, y) = iCtrlZYes(x, y)
-                NoTargets(x, y) = iCtrlZNo(x, y)
+                iNo(x, y) = iCtrlZNo(x, y)
                 iData1(x, y) = iCtrlZData1(x, y)
                 iData2(x, y) = iCtrlZData2(x, y)
                 iSel(x, y) = iCtrlZSel(x, y)

@@ -41,7 +41,7 @@ Public Class timercheck
 		' The grid is written only here, so Cancel discards all edits.
 		iType(iX, iY) = iSubType
 		iYes(iX, iY) = iSubYes
-		NoTargets(iX, iY) = iSubNo
+		iNo(iX, iY) = iSubNo
 		iData1(iX, iY) = iSubData1
 		iData2(iX, iY) = iSubData2
 
@@ -112,7 +112,7 @@ Public Class timercheck
 		If iType(iX, iY) = 8 Then
 			iSubType = iType(iX, iY)
 			iSubYes = iYes(iX, iY)
-			iSubNo = NoTargets(iX, iY)
+			iSubNo = iNo(iX, iY)
 			iSubData1 = iData1(iX, iY)
 			iSubData2 = iData2(iX, iY)
 		Else

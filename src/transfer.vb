@@ -95,9 +95,9 @@ Public Class transfer
         ' Blocks are written row by row: j is the outer loop and i the inner one.
         For j = 0 To 19
             For i = 0 To 19
-                ' iType takes the low 4 bits, iYes starts at bit 4 and NoTargets at bit 6. The
-                ' byte stays below 256 only while iType < 16, iYes < 4 and NoTargets < 4.
-                w256(iptr) = iType(i, j) + iYes(i, j) * 16 + NoTargets(i, j) * 64
+                ' iType takes the low 4 bits, iYes starts at bit 4 and iNo at bit 6. The
+                ' byte stays below 256 only while iType < 16, iYes < 4 and iNo < 4.
+                w256(iptr) = iType(i, j) + iYes(i, j) * 16 + iNo(i, j) * 64
                 iptr = iptr + 1
                 ' iData1 and iData2 are written as interleaved little-endian bytes: byte 0 of
                 ' each, then byte 1 of each, and so on. That gives 9 bytes per block.

@@ -7,7 +7,7 @@ Public Class DialogTests
                    Ui.WriteIni("COM1", "30", "30", "0", "0", "1", "1.50", "2.00", body, "512")
                    Dim f As main = Ui.StartMain()
                    For i As Integer = 0 To blocks.Length - 1
-                       iType(2 + i, 2) = blocks(i)(0) : iYes(2 + i, 2) = blocks(i)(1) : NoTargets(2 + i, 2) = blocks(i)(2) : iData1(2 + i, 2) = blocks(i)(3) : iData2(2 + i, 2) = blocks(i)(4)
+                       iType(2 + i, 2) = blocks(i)(0) : iYes(2 + i, 2) = blocks(i)(1) : iNo(2 + i, 2) = blocks(i)(2) : iData1(2 + i, 2) = blocks(i)(3) : iData2(2 + i, 2) = blocks(i)(4)
                    Next
                    For i As Integer = 0 To blocks.Length - 1
                        Dim act As Action(Of T) = acts(i)
@@ -21,7 +21,7 @@ Public Class DialogTests
                        Ui.Raise(f.Picture1, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, at.X, at.Y, 0))
                    Next
                    For i As Integer = 0 To blocks.Length - 1
-                       cells(i) = {iType(2 + i, 2), iYes(2 + i, 2), NoTargets(2 + i, 2), iData1(2 + i, 2), iData2(2 + i, 2)}
+                       cells(i) = {iType(2 + i, 2), iYes(2 + i, 2), iNo(2 + i, 2), iData1(2 + i, 2), iData2(2 + i, 2)}
                    Next
                    Ui.AnswerBox(DialogResult.No)
                    f.Close()

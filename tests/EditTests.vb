@@ -69,7 +69,7 @@ Public Class EditTests
     Private Shared Function Cells(ByVal ParamArray xy() As Integer) As String
         Dim s As String = ""
         For i As Integer = 0 To xy.Length - 1 Step 2
-            s &= Module1.iType(xy(i), xy(i + 1)) & "/" & Module1.iYes(xy(i), xy(i + 1)) & "/" & Module1.NoTargets(xy(i), xy(i + 1)) & " "
+            s &= Module1.iType(xy(i), xy(i + 1)) & "/" & Module1.iYes(xy(i), xy(i + 1)) & "/" & Module1.iNo(xy(i), xy(i + 1)) & " "
         Next
         s &= "sel"
         For y As Integer = 0 To 19

@@ -87,7 +87,7 @@ Module RobotUi
 
     ''' <summary>Empties the 20x20 grid of blocks.</summary>
     Sub ClearGrid()
-        For Each a As Integer(,) In {iType, iYes, NoTargets, iData1, iData2, iSel}
+        For Each a As Integer(,) In {iType, iYes, iNo, iData1, iData2, iSel}
             Array.Clear(a, 0, a.Length)
         Next
     End Sub
@@ -164,7 +164,7 @@ Public Class TransferTests
                        Dim f As main = Ui.StartMain()
                        ClearGrid()
                        ' No start block, and the motor's arrow points at an empty cell.
-                       iType(0, 1) = DefSensor : iYes(0, 1) = 3 : NoTargets(0, 1) = 1 : iData1(0, 1) = &HF : iData2(0, 1) = 3
+                       iType(0, 1) = DefSensor : iYes(0, 1) = 3 : iNo(0, 1) = 1 : iData1(0, 1) = &HF : iData2(0, 1) = 3
                        iType(0, 2) = DefMotor : iYes(0, 2) = 0 : iData1(0, 2) = &H12345678 : iData2(0, 2) = -2
                        Ui.AnswerBox(DialogResult.OK, Sub(t) checkText = t)
                        f.ButtonTransfer.PerformClick()
