@@ -71,29 +71,29 @@ Partial Public Class main
                     lineline = lineline Or 1
                 End If
             End If
-            ' Second pass: neighbours of type 5, 8, 15, DefMouseIconDrag or DefMouseIconDrop that
+            ' Second pass: neighbours of type 5, 8, 11, 12 or 15 that
             ' lead here through their iNo direction. The same bit is set with Or, so a side
             ' reached by both passes is counted once.
             If x > 0 Then
-                If (iType(x - 1, y) = 5 Or iType(x - 1, y) = 8 Or iType(x - 1, y) = DefMouseIconDrag Or iType(x - 1, y) = DefMouseIconDrop Or iType(x - 1, y) = 15) And iNo(x - 1, y) = 0 Then
+                If (iType(x - 1, y) = 5 Or iType(x - 1, y) = 8 Or iType(x - 1, y) = 11 Or iType(x - 1, y) = 12 Or iType(x - 1, y) = 15) And iNo(x - 1, y) = 0 Then
                     g.DrawImage(bLine(2), DefArrowSizeX + x * (DefBlockSizeX + DefArrowSizeX), DefArrowSizeY + y * (DefBlockSizeY + DefArrowSizeY))
                     lineline = lineline Or 8
                 End If
             End If
             If x < 20 Then
-                If (iType(x + 1, y) = 5 Or iType(x + 1, y) = 8 Or iType(x + 1, y) = DefMouseIconDrag Or iType(x + 1, y) = DefMouseIconDrop Or iType(x + 1, y) = 15) And iNo(x + 1, y) = 2 Then
+                If (iType(x + 1, y) = 5 Or iType(x + 1, y) = 8 Or iType(x + 1, y) = 11 Or iType(x + 1, y) = 12 Or iType(x + 1, y) = 15) And iNo(x + 1, y) = 2 Then
                     g.DrawImage(bLine(0), DefArrowSizeX + x * (DefBlockSizeX + DefArrowSizeX), DefArrowSizeY + y * (DefBlockSizeY + DefArrowSizeY))
                     lineline = lineline Or 4
                 End If
             End If
             If y > 0 Then
-                If (iType(x, y - 1) = 5 Or iType(x, y - 1) = 8 Or iType(x, y - 1) = DefMouseIconDrag Or iType(x, y - 1) = DefMouseIconDrop Or iType(x, y - 1) = 15) And iNo(x, y - 1) = 1 Then
+                If (iType(x, y - 1) = 5 Or iType(x, y - 1) = 8 Or iType(x, y - 1) = 11 Or iType(x, y - 1) = 12 Or iType(x, y - 1) = 15) And iNo(x, y - 1) = 1 Then
                     g.DrawImage(bLine(3), DefArrowSizeX + x * (DefBlockSizeX + DefArrowSizeX), DefArrowSizeY + y * (DefBlockSizeY + DefArrowSizeY))
                     lineline = lineline Or 2
                 End If
             End If
             If y < 20 Then
-                If (iType(x, y + 1) = 5 Or iType(x, y + 1) = 8 Or iType(x, y + 1) = DefMouseIconDrag Or iType(x, y + 1) = DefMouseIconDrop Or iType(x, y + 1) = 15) And iNo(x, y + 1) = 3 Then
+                If (iType(x, y + 1) = 5 Or iType(x, y + 1) = 8 Or iType(x, y + 1) = 11 Or iType(x, y + 1) = 12 Or iType(x, y + 1) = 15) And iNo(x, y + 1) = 3 Then
                     g.DrawImage(bLine(1), DefArrowSizeX + x * (DefBlockSizeX + DefArrowSizeX), DefArrowSizeY + y * (DefBlockSizeY + DefArrowSizeY))
                     lineline = lineline Or 1
                 End If
@@ -1157,12 +1157,12 @@ Partial Public Class main
                             m = m << 8
                             Font = New Font("MS UI Gothic", 8, FontStyle.Bold)
                             If x = -1 And y = -1 Then
-                                ' Columns step right by DefMouseIconDrop pixels per sensor, and
+                                ' Columns step right by 12 pixels per sensor, and
                                 ' odd columns sit 7 pixels lower, which staggers the labels.
-                                work_x = 9 + loop_t * DefMouseIconDrop
+                                work_x = 9 + loop_t * 12
                                 work_y = 33 + (loop_t Mod 2) * 7
                             Else
-                                work_x = DefArrowSizeX + x * (DefBlockSizeX + DefArrowSizeX) + 6 + loop_t * DefMouseIconDrop
+                                work_x = DefArrowSizeX + x * (DefBlockSizeX + DefArrowSizeX) + 6 + loop_t * 12
                                 work_y = DefArrowSizeY + y * (DefBlockSizeY + DefArrowSizeY) + 30 + (loop_t Mod 2) * 7
                             End If
                             sf.FormatFlags = 0

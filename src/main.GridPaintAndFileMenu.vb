@@ -2,7 +2,7 @@ Partial Public Class main
     Inherits System.Windows.Forms.Form
 
     Sub Picture1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Picture1.MouseMove
-        Static StaticValueOne As Integer = 0
+        Static iOldTick As Integer = 0
         Dim xx As Integer
         Dim mx As Integer
         Dim my As Integer
@@ -16,8 +16,8 @@ Partial Public Class main
         ' Every 250 ms the trail history shifts by one. Copying from the top down means no entry
         ' is overwritten before it has moved. Indexes reach 19, so the arrays need at least 20
         ' slots.
-        If GetTickCount() - StaticValueOne >= 250 Then
-            StaticValueOne = GetTickCount()
+        If GetTickCount() - iOldTick >= 250 Then
+            iOldTick = GetTickCount()
             For xx = 18 To 0 Step -1
                 iOldX_R_Before(xx + 1) = iOldX_R_Before(xx)
                 iOldY_R_Before(xx + 1) = iOldY_R_Before(xx)
@@ -380,28 +380,28 @@ Partial Public Class main
                 iOldY_R_Before(0) = iOldY
             End If
 
-            Dim DragMouseIcon100 As Pen
-            DragMouseIcon100 = New Pen(Color.Red, 3)
-            e.Graphics.DrawLine(DragMouseIcon100, iOldX, iOldY, iOldX_R_Before(0), iOldY_R_Before(0))
+            Dim objPen As Pen
+            objPen = New Pen(Color.Red, 3)
+            e.Graphics.DrawLine(objPen, iOldX, iOldY, iOldX_R_Before(0), iOldY_R_Before(0))
             ' MouseButtonsRight holds the last time the right button was seen up. The red trail
             ' therefore grows the longer the button is held, adding segments after 0.5, 1, 2 and
             ' 2.5 seconds.
             If GetTickCount() - MouseButtonsRight > 500 Then
-                e.Graphics.DrawLine(DragMouseIcon100, iOldX_R_Before(0), iOldY_R_Before(0), iOldX_R_Before(1), iOldY_R_Before(1))
+                e.Graphics.DrawLine(objPen, iOldX_R_Before(0), iOldY_R_Before(0), iOldX_R_Before(1), iOldY_R_Before(1))
             End If
             If GetTickCount() - MouseButtonsRight > 1000 Then
-                e.Graphics.DrawLine(DragMouseIcon100, iOldX_R_Before(1), iOldY_R_Before(1), iOldX_R_Before(2), iOldY_R_Before(2))
-                e.Graphics.DrawLine(DragMouseIcon100, iOldX_R_Before(2), iOldY_R_Before(2), iOldX_R_Before(3), iOldY_R_Before(3))
+                e.Graphics.DrawLine(objPen, iOldX_R_Before(1), iOldY_R_Before(1), iOldX_R_Before(2), iOldY_R_Before(2))
+                e.Graphics.DrawLine(objPen, iOldX_R_Before(2), iOldY_R_Before(2), iOldX_R_Before(3), iOldY_R_Before(3))
             End If
             If GetTickCount() - MouseButtonsRight > 2000 Then
-                e.Graphics.DrawLine(DragMouseIcon100, iOldX_R_Before(3), iOldY_R_Before(3), iOldX_R_Before(5), iOldY_R_Before(5))
-                e.Graphics.DrawLine(DragMouseIcon100, iOldX_R_Before(5), iOldY_R_Before(5), iOldX_R_Before(7), iOldY_R_Before(7))
+                e.Graphics.DrawLine(objPen, iOldX_R_Before(3), iOldY_R_Before(3), iOldX_R_Before(5), iOldY_R_Before(5))
+                e.Graphics.DrawLine(objPen, iOldX_R_Before(5), iOldY_R_Before(5), iOldX_R_Before(7), iOldY_R_Before(7))
             End If
             If GetTickCount() - MouseButtonsRight > 2500 Then
-                e.Graphics.DrawLine(DragMouseIcon100, iOldX_R_Before(7), iOldY_R_Before(7), iOldX_R_Before(9), iOldY_R_Before(9))
-                e.Graphics.DrawLine(DragMouseIcon100, iOldX_R_Before(9), iOldY_R_Before(9), iOldX_R_Before(DefMouseIconDrag), iOldY_R_Before(DefMouseIconDrag))
+                e.Graphics.DrawLine(objPen, iOldX_R_Before(7), iOldY_R_Before(7), iOldX_R_Before(9), iOldY_R_Before(9))
+                e.Graphics.DrawLine(objPen, iOldX_R_Before(9), iOldY_R_Before(9), iOldX_R_Before(11), iOldY_R_Before(11))
             End If
-            DragMouseIcon100.Dispose()
+            objPen.Dispose()
         Else
             MouseButtonsRight = GetTickCount()
             fMouseButtonsRight = False
