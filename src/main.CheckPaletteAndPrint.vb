@@ -20,105 +20,105 @@ Partial Public Class main
 		' blocks that nothing links to, and setting numbers used more than once. Returns True when
 		' nothing is found.
 		Dim i, j As Integer
-		Dim tempi2, tempi3 As Integer
-		Dim tempi4 As Integer
-		Dim Temp_NUM_01 As Integer
-		Dim Temp_NUM_02 As Integer
-		Dim Temp_NUM_03 As Integer
-		Dim Temp_NUM_04 As Integer
-		Dim Temp_NUM_05 As Integer
-		Dim Temp_NUM_06 As Integer
-		Dim Temp_NUM_07 As Integer
-		Dim Temp_NUM_08 As Integer
-		Dim Temp_NUM_09 As Integer
-		Dim Temp_NUM_10 As Integer
-		Dim Temp_NUM_11 As Integer
-		Dim Temp_NUM_12 As Integer
-		Dim Temp_NUM_13 As Integer
-		Dim Temp_NUM_14 As Integer
-		Dim Temp_NUM_15 As Integer
-		Dim Temp_NUM_16 As Integer
-		Dim Temp_NUM_17 As Integer
+		Dim iLinkChk, iUnlinkedCnt As Integer
+		Dim iLinkErrCnt As Integer
+		Dim iStartCnt As Integer
+		Dim iLabelCntA As Integer
+		Dim iLabelCntB As Integer
+		Dim iLabelCntC As Integer
+		Dim iLabelCntD As Integer
+		Dim iLabelCntE As Integer
+		Dim iLabelCntF As Integer
+		Dim iLabelCntG As Integer
+		Dim iLabelCntH As Integer
+		Dim iLabelCntI As Integer
+		Dim iLabelCntJ As Integer
+		Dim iLabelCntK As Integer
+		Dim iLabelCntL As Integer
+		Dim iLabelCntM As Integer
+		Dim iLabelCntN As Integer
+		Dim iLabelCntO As Integer
+		Dim iLabelCntP As Integer
 		Dim error_message As String
 		
-		Temp_NUM_01 = 0 ' 開始数
-		tempi4 = 0 ' リンクエラー数
-		tempi3 = 0 ' リンクされていない数
-		tempi2 = 0
-		Temp_NUM_02 = 0
-		Temp_NUM_03 = 0
-		Temp_NUM_04 = 0
-		Temp_NUM_05 = 0
-		Temp_NUM_06 = 0
-		Temp_NUM_07 = 0
-		Temp_NUM_08 = 0
-		Temp_NUM_09 = 0
-		Temp_NUM_10 = 0
-		Temp_NUM_11 = 0
-		Temp_NUM_12 = 0
-		Temp_NUM_13 = 0
-		Temp_NUM_14 = 0
-		Temp_NUM_15 = 0
-		Temp_NUM_16 = 0
-		Temp_NUM_17 = 0
+		iStartCnt = 0 ' 開始数
+		iLinkErrCnt = 0 ' リンクエラー数
+		iUnlinkedCnt = 0 ' リンクされていない数
+		iLinkChk = 0
+		iLabelCntA = 0
+		iLabelCntB = 0
+		iLabelCntC = 0
+		iLabelCntD = 0
+		iLabelCntE = 0
+		iLabelCntF = 0
+		iLabelCntG = 0
+		iLabelCntH = 0
+		iLabelCntI = 0
+		iLabelCntJ = 0
+		iLabelCntK = 0
+		iLabelCntL = 0
+		iLabelCntM = 0
+		iLabelCntN = 0
+		iLabelCntO = 0
+		iLabelCntP = 0
 		
 		error_message = ""
 		
-		' Temp_NUM_01 : 開始数チェック
-		' Temp_NUM_02-17 : 設定重複チェック
+		' iStartCnt : 開始数チェック
+		' iLabelCntA-P : 設定重複チェック
 		For j = 0 To 19
 			For i = 0 To 19
 				' ブロック種類設定チェック
-				tempi2 = 0
+				iLinkChk = 0
 				' Empty, start (1) and setting (3) cells are marked as linked up front, so they
 				' never add to the unlinked count.
 				Select Case iType(i, j)
 					Case 0
 						' 一切処理をしない
-						tempi2 = 2
+						iLinkChk = 2
 					Case 1 ' 開始
 						' 開始数をインクリメント
-						Temp_NUM_01 = Temp_NUM_01 + 1
+						iStartCnt = iStartCnt + 1
 						' 以後の処理はしない
-						tempi2 = 2
+						iLinkChk = 2
 					Case 3 ' 設定
 						' 設定の数をインクリメント
 						Select Case iData1(i, j)
 							Case 0
-								Temp_NUM_02 = Temp_NUM_02 + 1
+								iLabelCntA = iLabelCntA + 1
 							Case 1
-								Temp_NUM_03 = Temp_NUM_03 + 1
+								iLabelCntB = iLabelCntB + 1
 							Case 2
-								Temp_NUM_04 = Temp_NUM_04 + 1
+								iLabelCntC = iLabelCntC + 1
 							Case 3
-								Temp_NUM_05 = Temp_NUM_05 + 1
+								iLabelCntD = iLabelCntD + 1
 							Case 4
-								Temp_NUM_06 = Temp_NUM_06 + 1
+								iLabelCntE = iLabelCntE + 1
 							Case 5
-								Temp_NUM_07 = Temp_NUM_07 + 1
+								iLabelCntF = iLabelCntF + 1
 							Case 6
-								Temp_NUM_08 = Temp_NUM_08 + 1
+								iLabelCntG = iLabelCntG + 1
 							Case 7
-								Temp_NUM_09 = Temp_NUM_09 + 1
+								iLabelCntH = iLabelCntH + 1
 							Case 8
-								Temp_NUM_10 = Temp_NUM_10 + 1
+								iLabelCntI = iLabelCntI + 1
 							Case 9
-								Temp_NUM_11 = Temp_NUM_11 + 1
+								iLabelCntJ = iLabelCntJ + 1
 							Case 10
-								Temp_NUM_12 = Temp_NUM_12 + 1
+								iLabelCntK = iLabelCntK + 1
 							Case 11
-								Temp_NUM_13 = Temp_NUM_13 + 1
+								iLabelCntL = iLabelCntL + 1
 							Case 12
-								Temp_NUM_14 = Temp_NUM_14 + 1
+								iLabelCntM = iLabelCntM + 1
 							Case 13
-								Temp_NUM_15 = Temp_NUM_15 + 1
+								iLabelCntN = iLabelCntN + 1
 							Case 14
-								Temp_NUM_16 = Temp_NUM_16 + 1
+								iLabelCntO = iLabelCntO + 1
 							Case 15
-								Temp_NUM_17 = Temp_NUM_17 + 1
+								iLabelCntP = iLabelCntP + 1
 						End Select
 						' 以後の処理はしない
-						tempi2 = 2
+						iLinkChk = 2
 					' A judgment block counts as linked only when a neighbour's arrow points back
 					' at it: the right neighbour pointing left (2), the lower one pointing up (3),
 					' the left one pointing right (0), or the upper one pointing down (1). Arrows
@@ -131,14 +131,14 @@ Partial Public Class main
 								Case 0, 4 '(なにもしない)
 								Case 1, 2, 3, 6, 7, 9, 10, 13, 14 ' 判定
 									If iYes(i + 1, j) = (2) Then
-										tempi2 = 2
+										iLinkChk = 2
 									End If
 								Case 5, 8, 11, 12, 15 ' 判定(ダブル)
 									If iYes(i + 1, j) = (2) Then
-										tempi2 = 2
+										iLinkChk = 2
 									End If
 									If iNo(i + 1, j) = (2) Then
-										tempi2 = 2
+										iLinkChk = 2
 									End If
 							End Select
 						End If
@@ -148,14 +148,14 @@ Partial Public Class main
 								Case 0, 4 '(なにもしない)
 								Case 1, 2, 3, 6, 7, 9, 10, 13, 14 ' 判定
 									If iYes(i, j + 1) = (3) Then
-										tempi2 = 2
+										iLinkChk = 2
 									End If
 								Case 5, 8, 11, 12, 15 ' 判定(ダブル)
 									If iYes(i, j + 1) = (3) Then
-										tempi2 = 2
+										iLinkChk = 2
 									End If
 									If iNo(i, j + 1) = (3) Then
-										tempi2 = 2
+										iLinkChk = 2
 									End If
 							End Select
 						End If
@@ -165,14 +165,14 @@ Partial Public Class main
 								Case 0, 4 '(なにもしない)
 								Case 1, 2, 3, 6, 7, 9, 10, 13, 14 ' 判定
 									If iYes(i - 1, j) = (0) Then
-										tempi2 = 2
+										iLinkChk = 2
 									End If
 								Case 5, 8, 11, 12, 15 ' 判定(ダブル)
 									If iYes(i - 1, j) = (0) Then
-										tempi2 = 2
+										iLinkChk = 2
 									End If
 									If iNo(i - 1, j) = (0) Then
-										tempi2 = 2
+										iLinkChk = 2
 									End If
 							End Select
 						End If
@@ -182,65 +182,65 @@ Partial Public Class main
 								Case 0, 4 '(なにもしない)
 								Case 1, 2, 3, 6, 7, 9, 10, 13, 14 ' 判定
 									If iYes(i, j - 1) = (1) Then
-										tempi2 = 2
+										iLinkChk = 2
 									End If
 								Case 5, 8, 11, 12, 15 ' 判定(ダブル)
 									If iYes(i, j - 1) = (1) Then
-										tempi2 = 2
+										iLinkChk = 2
 									End If
 									If iNo(i, j - 1) = (1) Then
-										tempi2 = 2
+										iLinkChk = 2
 									End If
 							End Select
 						End If
 				End Select
 				' どこからもリンクされていない
-				If tempi2 <> 2 Then
-					tempi3 = tempi3 + 1
+				If iLinkChk <> 2 Then
+					iUnlinkedCnt = iUnlinkedCnt + 1
 				End If
 				' リンク上のエラー
-				tempi2 = 0
+				iLinkChk = 0
 				' This second pass counts link errors. A single-exit block needs its yes arrow to
-				' land on a non-empty cell, and a double block needs both arrows to, so tempi2
+				' land on a non-empty cell, and a double block needs both arrows to, so iLinkChk
 				' must reach exactly 2. An arrow pointing off the grid edge counts as landing. A
-				' direction outside 0 to 3 leaves tempi2 short and counts as an error. Types 0 and
+				' direction outside 0 to 3 leaves iLinkChk short and counts as an error. Types 0 and
 				' 4 are never checked.
 				Select Case iType(i, j)
 					Case 0, 4 ' (なにもしない)
-						tempi2 = 2
+						iLinkChk = 2
 					Case 1, 2, 3, 6, 7, 9, 10, 13, 14 ' 判定
 						Select Case iYes(i, j)
 							Case 0 ' 右
 								If i < 19 Then
 									If iType(i + 1, j) <> 0 Then
-										tempi2 = 2
+										iLinkChk = 2
 									End If
 								Else
-									tempi2 = 2
+									iLinkChk = 2
 								End If
 							Case 1 ' 下
 								If j < 19 Then
 									If iType(i, j + 1) <> 0 Then
-										tempi2 = 2
+										iLinkChk = 2
 									End If
 								Else
-									tempi2 = 2
+									iLinkChk = 2
 								End If
 							Case 2 ' 左
 								If i > 0 Then
 									If iType(i - 1, j) <> 0 Then
-										tempi2 = 2
+										iLinkChk = 2
 									End If
 								Else
-									tempi2 = 2
+									iLinkChk = 2
 								End If
 							Case 3 ' 上
 								If j > 0 Then
 									If iType(i, j - 1) <> 0 Then
-										tempi2 = 2
+										iLinkChk = 2
 									End If
 								Else
-									tempi2 = 2
+									iLinkChk = 2
 								End If
 						End Select
 					Case 5, 8, 11, 12, 15 ' 判定(ダブル)
@@ -248,141 +248,141 @@ Partial Public Class main
 							Case 0 ' 右
 								If i < 19 Then
 									If iType(i + 1, j) <> 0 Then
-										tempi2 = tempi2 + 1
+										iLinkChk = iLinkChk + 1
 									End If
 								Else
-									tempi2 = tempi2 + 1
+									iLinkChk = iLinkChk + 1
 								End If
 							Case 1 ' 下
 								If j < 19 Then
 									If iType(i, j + 1) <> 0 Then
-										tempi2 = tempi2 + 1
+										iLinkChk = iLinkChk + 1
 									End If
 								Else
-									tempi2 = tempi2 + 1
+									iLinkChk = iLinkChk + 1
 								End If
 							Case 2 ' 左
 								If i > 0 Then
 									If iType(i - 1, j) <> 0 Then
-										tempi2 = tempi2 + 1
+										iLinkChk = iLinkChk + 1
 									End If
 								Else
-									tempi2 = tempi2 + 1
+									iLinkChk = iLinkChk + 1
 								End If
 							Case 3 ' 上
 								If j > 0 Then
 									If iType(i, j - 1) <> 0 Then
-										tempi2 = tempi2 + 1
+										iLinkChk = iLinkChk + 1
 									End If
 								Else
-									tempi2 = tempi2 + 1
+									iLinkChk = iLinkChk + 1
 								End If
 						End Select
 						Select Case iNo(i, j)
 							Case 0 ' 右
 								If i < 19 Then
 									If iType(i + 1, j) <> 0 Then
-										tempi2 = tempi2 + 1
+										iLinkChk = iLinkChk + 1
 									End If
 								Else
-									tempi2 = tempi2 + 1
+									iLinkChk = iLinkChk + 1
 								End If
 							Case 1 ' 下
 								If j < 19 Then
 									If iType(i, j + 1) <> 0 Then
-										tempi2 = tempi2 + 1
+										iLinkChk = iLinkChk + 1
 									End If
 								Else
-									tempi2 = tempi2 + 1
+									iLinkChk = iLinkChk + 1
 								End If
 							Case 2 ' 左
 								If i > 0 Then
 									If iType(i - 1, j) <> 0 Then
-										tempi2 = tempi2 + 1
+										iLinkChk = iLinkChk + 1
 									End If
 								Else
-									tempi2 = tempi2 + 1
+									iLinkChk = iLinkChk + 1
 								End If
 							Case 3 ' 上
 								If j > 0 Then
 									If iType(i, j - 1) <> 0 Then
-										tempi2 = tempi2 + 1
+										iLinkChk = iLinkChk + 1
 									End If
 								Else
-									tempi2 = tempi2 + 1
+									iLinkChk = iLinkChk + 1
 								End If
 						End Select
 				End Select
 				' エラーが発生
-				If tempi2 <> 2 Then
-					tempi4 = tempi4 + 1
+				If iLinkChk <> 2 Then
+					iLinkErrCnt = iLinkErrCnt + 1
 				End If
 			Next
 		Next
 		
 		' チェック 開始数が1以外
-		If Temp_NUM_01 = 0 Then
+		If iStartCnt = 0 Then
 			error_message = error_message & My.Resources.String6.ToString & vbCrLf & vbCrLf
 		End If
-		If Temp_NUM_01 > 1 Then
-			error_message = error_message & My.Resources.String7.ToString & Temp_NUM_01 & My.Resources.String8.ToString & vbCrLf & vbCrLf
+		If iStartCnt > 1 Then
+			error_message = error_message & My.Resources.String7.ToString & iStartCnt & My.Resources.String8.ToString & vbCrLf & vbCrLf
 		End If
 		' チェック リンク先にエラー
-		If tempi4 > 0 Then
-			error_message = error_message & My.Resources.String9.ToString & tempi4 & My.Resources.String10.ToString & vbCrLf & vbCrLf
+		If iLinkErrCnt > 0 Then
+			error_message = error_message & My.Resources.String9.ToString & iLinkErrCnt & My.Resources.String10.ToString & vbCrLf & vbCrLf
 		End If
 		' チェック リンクされていないブロック
-		If tempi3 > 0 Then
-			error_message = error_message & My.Resources.String11.ToString & tempi3 & My.Resources.String12.ToString & vbCrLf & vbCrLf
+		If iUnlinkedCnt > 0 Then
+			error_message = error_message & My.Resources.String11.ToString & iUnlinkedCnt & My.Resources.String12.ToString & vbCrLf & vbCrLf
 		End If
 		' チェック 設定の重複
-		If Temp_NUM_02 > 1 Then
-			error_message = error_message & My.Resources.String13.ToString & Temp_NUM_02 & My.Resources.String14.ToString & vbCrLf & vbCrLf
+		If iLabelCntA > 1 Then
+			error_message = error_message & My.Resources.String13.ToString & iLabelCntA & My.Resources.String14.ToString & vbCrLf & vbCrLf
 		End If
-		If Temp_NUM_03 > 1 Then
-			error_message = error_message & My.Resources.String15.ToString & Temp_NUM_03 & My.Resources.String16.ToString & vbCrLf & vbCrLf
+		If iLabelCntB > 1 Then
+			error_message = error_message & My.Resources.String15.ToString & iLabelCntB & My.Resources.String16.ToString & vbCrLf & vbCrLf
 		End If
-		If Temp_NUM_04 > 1 Then
-			error_message = error_message & My.Resources.String17.ToString & Temp_NUM_04 & My.Resources.String18.ToString & vbCrLf & vbCrLf
+		If iLabelCntC > 1 Then
+			error_message = error_message & My.Resources.String17.ToString & iLabelCntC & My.Resources.String18.ToString & vbCrLf & vbCrLf
 		End If
-		If Temp_NUM_05 > 1 Then
-			error_message = error_message & My.Resources.String19.ToString & Temp_NUM_05 & My.Resources.String20.ToString & vbCrLf & vbCrLf
+		If iLabelCntD > 1 Then
+			error_message = error_message & My.Resources.String19.ToString & iLabelCntD & My.Resources.String20.ToString & vbCrLf & vbCrLf
 		End If
-		If Temp_NUM_06 > 1 Then
-			error_message = error_message & My.Resources.String21.ToString & Temp_NUM_06 & My.Resources.String22.ToString & vbCrLf & vbCrLf
+		If iLabelCntE > 1 Then
+			error_message = error_message & My.Resources.String21.ToString & iLabelCntE & My.Resources.String22.ToString & vbCrLf & vbCrLf
 		End If
-		If Temp_NUM_07 > 1 Then
-			error_message = error_message & My.Resources.String23.ToString & Temp_NUM_07 & My.Resources.String24.ToString & vbCrLf & vbCrLf
+		If iLabelCntF > 1 Then
+			error_message = error_message & My.Resources.String23.ToString & iLabelCntF & My.Resources.String24.ToString & vbCrLf & vbCrLf
 		End If
-		If Temp_NUM_08 > 1 Then
-			error_message = error_message & My.Resources.String25.ToString & Temp_NUM_08 & My.Resources.String26.ToString & vbCrLf & vbCrLf
+		If iLabelCntG > 1 Then
+			error_message = error_message & My.Resources.String25.ToString & iLabelCntG & My.Resources.String26.ToString & vbCrLf & vbCrLf
 		End If
-		If Temp_NUM_09 > 1 Then
-			error_message = error_message & My.Resources.String27.ToString & Temp_NUM_09 & My.Resources.String28.ToString & vbCrLf & vbCrLf
+		If iLabelCntH > 1 Then
+			error_message = error_message & My.Resources.String27.ToString & iLabelCntH & My.Resources.String28.ToString & vbCrLf & vbCrLf
 		End If
-		If Temp_NUM_10 > 1 Then
-			error_message = error_message & My.Resources.String29.ToString & Temp_NUM_10 & My.Resources.String30.ToString & vbCrLf & vbCrLf
+		If iLabelCntI > 1 Then
+			error_message = error_message & My.Resources.String29.ToString & iLabelCntI & My.Resources.String30.ToString & vbCrLf & vbCrLf
 		End If
-		If Temp_NUM_11 > 1 Then
-			error_message = error_message & My.Resources.String31.ToString & Temp_NUM_11 & My.Resources.String32.ToString & vbCrLf & vbCrLf
+		If iLabelCntJ > 1 Then
+			error_message = error_message & My.Resources.String31.ToString & iLabelCntJ & My.Resources.String32.ToString & vbCrLf & vbCrLf
 		End If
-		If Temp_NUM_12 > 1 Then
-			error_message = error_message & My.Resources.String33.ToString & Temp_NUM_12 & My.Resources.String34.ToString & vbCrLf & vbCrLf
+		If iLabelCntK > 1 Then
+			error_message = error_message & My.Resources.String33.ToString & iLabelCntK & My.Resources.String34.ToString & vbCrLf & vbCrLf
 		End If
-		If Temp_NUM_13 > 1 Then
-			error_message = error_message & My.Resources.String35.ToString & Temp_NUM_13 & My.Resources.String36.ToString & vbCrLf & vbCrLf
+		If iLabelCntL > 1 Then
+			error_message = error_message & My.Resources.String35.ToString & iLabelCntL & My.Resources.String36.ToString & vbCrLf & vbCrLf
 		End If
-		If Temp_NUM_14 > 1 Then
-			error_message = error_message & My.Resources.String37.ToString & Temp_NUM_14 & My.Resources.String38.ToString & vbCrLf & vbCrLf
+		If iLabelCntM > 1 Then
+			error_message = error_message & My.Resources.String37.ToString & iLabelCntM & My.Resources.String38.ToString & vbCrLf & vbCrLf
 		End If
-		If Temp_NUM_15 > 1 Then
-			error_message = error_message & My.Resources.String39.ToString & Temp_NUM_15 & My.Resources.String40.ToString & vbCrLf & vbCrLf
+		If iLabelCntN > 1 Then
+			error_message = error_message & My.Resources.String39.ToString & iLabelCntN & My.Resources.String40.ToString & vbCrLf & vbCrLf
 		End If
-		If Temp_NUM_16 > 1 Then
-			error_message = error_message & My.Resources.String41.ToString & Temp_NUM_16 & My.Resources.String42.ToString & vbCrLf & vbCrLf
+		If iLabelCntO > 1 Then
+			error_message = error_message & My.Resources.String41.ToString & iLabelCntO & My.Resources.String42.ToString & vbCrLf & vbCrLf
 		End If
-		If Temp_NUM_17 > 1 Then
-			error_message = error_message & My.Resources.String43.ToString & Temp_NUM_17 & My.Resources.String44.ToString & vbCrLf & vbCrLf
+		If iLabelCntP > 1 Then
+			error_message = error_message & My.Resources.String43.ToString & iLabelCntP & My.Resources.String44.ToString & vbCrLf & vbCrLf
 		End If
 		
 		' エラー発生
@@ -436,13 +436,13 @@ Partial Public Class main
 	' MouseMove処理
 	'==========================================================
 	Private Sub Buttons_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
-		Dim RectangleProperty As System.Drawing.Rectangle
+		Dim dxy As System.Drawing.Rectangle
 		Dim Button As System.Windows.Forms.Control
 		Dim Path As New GraphicsPath()
 		Dim X As Integer
 		Dim Y As Integer
-		Dim tempi1 As Integer
-		Dim tempi2 As Integer
+		Dim BlockNoX As Integer
+		Dim BlockNoY As Integer
 		
 		Button = CType(sender, System.Windows.Forms.Control)
 		
@@ -505,8 +505,8 @@ Partial Public Class main
 				X = 0
 				Y = 0
 				' BOXの位置を計算
-				tempi1 = (DefArrowSizeX + DefBlockSizeX) * X
-				tempi2 = (DefArrowSizeY + DefBlockSizeY) * Y
+				BlockNoX = (DefArrowSizeX + DefBlockSizeX) * X
+				BlockNoY = (DefArrowSizeY + DefBlockSizeY) * Y
 				' The ghost's region follows the block outline, plus a small square for each arrow
 				' stub, so only the block shape shows while dragging. The outline is an octagon
 				' with 8-pixel corners cut off, or a rectangle when sBODY_TYPE is "5".
@@ -514,58 +514,58 @@ Partial Public Class main
 					Case 0 ' なにもしない
 					Case 4
 						If sBODY_TYPE <> "5" Then ' 通常型
-							Path.AddPolygon(New Point() {New Point(DefArrowSizeX + 8 + tempi1, DefArrowSizeY + 0 + tempi2), New Point(DefArrowSizeX + DefBlockSizeX - 8 + tempi1, DefArrowSizeY + 0 + tempi2), New Point(DefArrowSizeX + DefBlockSizeX + tempi1, DefArrowSizeY + 8 + tempi2), New Point(DefArrowSizeX + DefBlockSizeX + tempi1, DefArrowSizeY + DefBlockSizeY - 8 + tempi2), New Point(DefArrowSizeX + DefBlockSizeX - 8 + tempi1, DefArrowSizeY + DefBlockSizeY + tempi2), New Point(DefArrowSizeX + 8 + tempi1, DefArrowSizeY + DefBlockSizeY + tempi2), New Point(DefArrowSizeX + tempi1, DefArrowSizeY + DefBlockSizeY - 8 + tempi2), New Point(DefArrowSizeX + tempi1, DefArrowSizeY + 8 + tempi2)})
+							Path.AddPolygon(New Point() {New Point(DefArrowSizeX + 8 + BlockNoX, DefArrowSizeY + 0 + BlockNoY), New Point(DefArrowSizeX + DefBlockSizeX - 8 + BlockNoX, DefArrowSizeY + 0 + BlockNoY), New Point(DefArrowSizeX + DefBlockSizeX + BlockNoX, DefArrowSizeY + 8 + BlockNoY), New Point(DefArrowSizeX + DefBlockSizeX + BlockNoX, DefArrowSizeY + DefBlockSizeY - 8 + BlockNoY), New Point(DefArrowSizeX + DefBlockSizeX - 8 + BlockNoX, DefArrowSizeY + DefBlockSizeY + BlockNoY), New Point(DefArrowSizeX + 8 + BlockNoX, DefArrowSizeY + DefBlockSizeY + BlockNoY), New Point(DefArrowSizeX + BlockNoX, DefArrowSizeY + DefBlockSizeY - 8 + BlockNoY), New Point(DefArrowSizeX + BlockNoX, DefArrowSizeY + 8 + BlockNoY)})
 						Else ' 表計算型
-							RectangleProperty = New Rectangle(tempi1, 0, DefBlockSizeX + tempi2, DefBlockSizeY)
-							Path.AddRectangle(RectangleProperty)
+							dxy = New Rectangle(BlockNoX, 0, DefBlockSizeX + BlockNoY, DefBlockSizeY)
+							Path.AddRectangle(dxy)
 						End If
 					Case 1, 2, 3, 6, 7, 9, 10, 13, 14 ' 判定
 						If sBODY_TYPE <> "5" Then ' 通常型
-							Path.AddPolygon(New Point() {New Point(DefArrowSizeX + 8 + tempi1, DefArrowSizeY + 0 + tempi2), New Point(DefArrowSizeX + DefBlockSizeX - 8 + tempi1, DefArrowSizeY + 0 + tempi2), New Point(DefArrowSizeX + DefBlockSizeX + tempi1, DefArrowSizeY + 8 + tempi2), New Point(DefArrowSizeX + DefBlockSizeX + tempi1, DefArrowSizeY + DefBlockSizeY - 8 + tempi2), New Point(DefArrowSizeX + DefBlockSizeX - 8 + tempi1, DefArrowSizeY + DefBlockSizeY + tempi2), New Point(DefArrowSizeX + 8 + tempi1, DefArrowSizeY + DefBlockSizeY + tempi2), New Point(DefArrowSizeX + tempi1, DefArrowSizeY + DefBlockSizeY - 8 + tempi2), New Point(DefArrowSizeX + tempi1, DefArrowSizeY + 8 + tempi2)})
+							Path.AddPolygon(New Point() {New Point(DefArrowSizeX + 8 + BlockNoX, DefArrowSizeY + 0 + BlockNoY), New Point(DefArrowSizeX + DefBlockSizeX - 8 + BlockNoX, DefArrowSizeY + 0 + BlockNoY), New Point(DefArrowSizeX + DefBlockSizeX + BlockNoX, DefArrowSizeY + 8 + BlockNoY), New Point(DefArrowSizeX + DefBlockSizeX + BlockNoX, DefArrowSizeY + DefBlockSizeY - 8 + BlockNoY), New Point(DefArrowSizeX + DefBlockSizeX - 8 + BlockNoX, DefArrowSizeY + DefBlockSizeY + BlockNoY), New Point(DefArrowSizeX + 8 + BlockNoX, DefArrowSizeY + DefBlockSizeY + BlockNoY), New Point(DefArrowSizeX + BlockNoX, DefArrowSizeY + DefBlockSizeY - 8 + BlockNoY), New Point(DefArrowSizeX + BlockNoX, DefArrowSizeY + 8 + BlockNoY)})
 						Else ' 表計算型
-							RectangleProperty = New Rectangle(tempi1, 0, DefBlockSizeX + tempi2, DefBlockSizeY)
-							Path.AddRectangle(RectangleProperty)
+							dxy = New Rectangle(BlockNoX, 0, DefBlockSizeX + BlockNoY, DefBlockSizeY)
+							Path.AddRectangle(dxy)
 						End If
 						Select Case iMoveYes(X, Y)
 							Case EN_TZ_YES_TYPE.EN_YES_RIGHT
-								RectangleProperty = New Rectangle(DefArrowSizeX + DefBlockSizeX + tempi1, DefBlockSizeY / 2 + tempi2, DefArrowSizeX, DefArrowSizeY)
+								dxy = New Rectangle(DefArrowSizeX + DefBlockSizeX + BlockNoX, DefBlockSizeY / 2 + BlockNoY, DefArrowSizeX, DefArrowSizeY)
 							Case EN_TZ_YES_TYPE.EN_YES_DOWN
-								RectangleProperty = New Rectangle(DefArrowSizeX + DefBlockSizeX / 2 + tempi1, DefArrowSizeY + DefBlockSizeY + tempi2, DefArrowSizeX, DefArrowSizeY)
+								dxy = New Rectangle(DefArrowSizeX + DefBlockSizeX / 2 + BlockNoX, DefArrowSizeY + DefBlockSizeY + BlockNoY, DefArrowSizeX, DefArrowSizeY)
 							Case EN_TZ_YES_TYPE.EN_YES_LEFT
-								RectangleProperty = New Rectangle(0 + tempi1, DefArrowSizeY + DefBlockSizeY / 2 + tempi2, DefArrowSizeX, DefArrowSizeY)
+								dxy = New Rectangle(0 + BlockNoX, DefArrowSizeY + DefBlockSizeY / 2 + BlockNoY, DefArrowSizeX, DefArrowSizeY)
 							Case EN_TZ_YES_TYPE.EN_YES_UP
-								RectangleProperty = New Rectangle(DefBlockSizeX / 2 + tempi1, 0 + tempi2, DefArrowSizeX, DefArrowSizeY)
+								dxy = New Rectangle(DefBlockSizeX / 2 + BlockNoX, 0 + BlockNoY, DefArrowSizeX, DefArrowSizeY)
 						End Select
-						Path.AddRectangle(RectangleProperty)
+						Path.AddRectangle(dxy)
 					Case 5, 8, 11, 12, 15 ' 判定(ダブル)
 						If sBODY_TYPE <> "5" Then ' 通常型
-							Path.AddPolygon(New Point() {New Point(DefArrowSizeX + 8 + tempi1, DefArrowSizeY + 0 + tempi2), New Point(DefArrowSizeX + DefBlockSizeX - 8 + tempi1, DefArrowSizeY + 0 + tempi2), New Point(DefArrowSizeX + DefBlockSizeX + tempi1, DefArrowSizeY + 8 + tempi2), New Point(DefArrowSizeX + DefBlockSizeX + tempi1, DefArrowSizeY + DefBlockSizeY - 8 + tempi2), New Point(DefArrowSizeX + DefBlockSizeX - 8 + tempi1, DefArrowSizeY + DefBlockSizeY + tempi2), New Point(DefArrowSizeX + 8 + tempi1, DefArrowSizeY + DefBlockSizeY + tempi2), New Point(DefArrowSizeX + tempi1, DefArrowSizeY + DefBlockSizeY - 8 + tempi2), New Point(DefArrowSizeX + tempi1, DefArrowSizeY + 8 + tempi2)})
+							Path.AddPolygon(New Point() {New Point(DefArrowSizeX + 8 + BlockNoX, DefArrowSizeY + 0 + BlockNoY), New Point(DefArrowSizeX + DefBlockSizeX - 8 + BlockNoX, DefArrowSizeY + 0 + BlockNoY), New Point(DefArrowSizeX + DefBlockSizeX + BlockNoX, DefArrowSizeY + 8 + BlockNoY), New Point(DefArrowSizeX + DefBlockSizeX + BlockNoX, DefArrowSizeY + DefBlockSizeY - 8 + BlockNoY), New Point(DefArrowSizeX + DefBlockSizeX - 8 + BlockNoX, DefArrowSizeY + DefBlockSizeY + BlockNoY), New Point(DefArrowSizeX + 8 + BlockNoX, DefArrowSizeY + DefBlockSizeY + BlockNoY), New Point(DefArrowSizeX + BlockNoX, DefArrowSizeY + DefBlockSizeY - 8 + BlockNoY), New Point(DefArrowSizeX + BlockNoX, DefArrowSizeY + 8 + BlockNoY)})
 						Else ' 表計算型
-							RectangleProperty = New Rectangle(tempi1, 0, DefBlockSizeX + tempi2, DefBlockSizeY)
-							Path.AddRectangle(RectangleProperty)
+							dxy = New Rectangle(BlockNoX, 0, DefBlockSizeX + BlockNoY, DefBlockSizeY)
+							Path.AddRectangle(dxy)
 						End If
 						Select Case iMoveYes(X, Y)
 							Case EN_TZ_YES_TYPE.EN_YES_RIGHT
-								RectangleProperty = New Rectangle(DefArrowSizeX + DefBlockSizeX + tempi1, DefBlockSizeY / 2 + tempi2, DefArrowSizeX, DefArrowSizeY)
+								dxy = New Rectangle(DefArrowSizeX + DefBlockSizeX + BlockNoX, DefBlockSizeY / 2 + BlockNoY, DefArrowSizeX, DefArrowSizeY)
 							Case EN_TZ_YES_TYPE.EN_YES_DOWN
-								RectangleProperty = New Rectangle(DefArrowSizeX + DefBlockSizeX / 2 + tempi1, DefArrowSizeY + DefBlockSizeY + tempi2, DefArrowSizeX, DefArrowSizeY)
+								dxy = New Rectangle(DefArrowSizeX + DefBlockSizeX / 2 + BlockNoX, DefArrowSizeY + DefBlockSizeY + BlockNoY, DefArrowSizeX, DefArrowSizeY)
 							Case EN_TZ_YES_TYPE.EN_YES_LEFT
-								RectangleProperty = New Rectangle(0 + tempi1, DefArrowSizeY + DefBlockSizeY / 2 + tempi2, DefArrowSizeX, DefArrowSizeY)
+								dxy = New Rectangle(0 + BlockNoX, DefArrowSizeY + DefBlockSizeY / 2 + BlockNoY, DefArrowSizeX, DefArrowSizeY)
 							Case EN_TZ_YES_TYPE.EN_YES_UP
-								RectangleProperty = New Rectangle(DefBlockSizeX / 2 + tempi1, 0, DefArrowSizeX + tempi2, DefArrowSizeY)
+								dxy = New Rectangle(DefBlockSizeX / 2 + BlockNoX, 0, DefArrowSizeX + BlockNoY, DefArrowSizeY)
 						End Select
-						Path.AddRectangle(RectangleProperty)
+						Path.AddRectangle(dxy)
 						Select Case iMoveNo(X, Y)
 							Case EN_TZ_NO_TYPE.EN_NO_RIGHT
-								RectangleProperty = New Rectangle(DefArrowSizeX + DefBlockSizeX + tempi1, DefBlockSizeY / 2 + tempi2, DefArrowSizeX, DefArrowSizeY)
+								dxy = New Rectangle(DefArrowSizeX + DefBlockSizeX + BlockNoX, DefBlockSizeY / 2 + BlockNoY, DefArrowSizeX, DefArrowSizeY)
 							Case EN_TZ_NO_TYPE.EN_NO_DOWN
-								RectangleProperty = New Rectangle(DefArrowSizeX + DefBlockSizeX / 2 + tempi1, DefArrowSizeY + DefBlockSizeY + tempi2, DefArrowSizeX, DefArrowSizeY)
+								dxy = New Rectangle(DefArrowSizeX + DefBlockSizeX / 2 + BlockNoX, DefArrowSizeY + DefBlockSizeY + BlockNoY, DefArrowSizeX, DefArrowSizeY)
 							Case EN_TZ_NO_TYPE.EN_NO_LEFT
-								RectangleProperty = New Rectangle(0 + tempi1, DefArrowSizeY + DefBlockSizeY / 2 + tempi2, DefArrowSizeX, DefArrowSizeY)
+								dxy = New Rectangle(0 + BlockNoX, DefArrowSizeY + DefBlockSizeY / 2 + BlockNoY, DefArrowSizeX, DefArrowSizeY)
 							Case EN_TZ_NO_TYPE.EN_NO_UP
-								RectangleProperty = New Rectangle(DefBlockSizeX / 2 + tempi1, 0 + tempi2, DefArrowSizeX, DefArrowSizeY)
+								dxy = New Rectangle(DefBlockSizeX / 2 + BlockNoX, 0 + BlockNoY, DefArrowSizeX, DefArrowSizeY)
 						End Select
-						Path.AddRectangle(RectangleProperty)
+						Path.AddRectangle(dxy)
 				End Select
 				Picture3.Region = New System.Drawing.Region(Path)
 				' The ghost is one arrow wider and taller than a cell, (arrow + block) × 1 +
