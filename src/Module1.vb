@@ -105,7 +105,7 @@ Module Module1
     Public bDipswOff(4) As Bitmap
     Public bServoAngle(7) As Bitmap
     Public bServo2Angle(7) As Bitmap
-    Public LedOnImages(4) As Bitmap
+    Public bLedOn(4) As Bitmap
     Public bLedOff(4) As Bitmap
     Public bArrowNone As Bitmap
     Public bArrowNorm(4) As Bitmap

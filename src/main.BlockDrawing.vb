@@ -1109,14 +1109,14 @@ Partial Public Class main
                         End If
                 End Select
             Case 14
-                ' Four LED bits, bit 3 down to 0. A set bit draws LedOnImages and a clear bit
+                ' Four LED bits, bit 3 down to 0. A set bit draws bLedOn and a clear bit
                 ' draws bLedOff.
                 For loop_t = 3 To 0 Step -1
                     If (data1 And (2 ^ loop_t)) <> 0 Then
                         If x = -1 And y = -1 Then
-                            g.DrawImage(LedOnImages(loop_t), 3, 3)
+                            g.DrawImage(bLedOn(loop_t), 3, 3)
                         Else
-                            g.DrawImage(LedOnImages(loop_t), DefArrowSizeX + x * (DefBlockSizeX + DefArrowSizeX), DefArrowSizeY + y * (DefBlockSizeY + DefArrowSizeY))
+                            g.DrawImage(bLedOn(loop_t), DefArrowSizeX + x * (DefBlockSizeX + DefArrowSizeX), DefArrowSizeY + y * (DefBlockSizeY + DefArrowSizeY))
                         End If
                     Else
                         If x = -1 And y = -1 Then

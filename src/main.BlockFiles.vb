@@ -38,8 +38,8 @@ Partial Public Class main
 
         iDownX = -1
         iDownY = -1
-        _mouseUpCellX = -1
-        _mouseUpCellY = -1
+        iUpX = -1
+        iUpY = -1
         iRectDownX = -1
         iRectDownY = -1
         iRectUpX = -1

@@ -35,7 +35,7 @@ Partial Public Class main
 
     Private Sub Picture1_MouseUp(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles Picture1.MouseUp
         Dim i, j, k, l As Integer
-        Dim m, n, p, Ret As Integer
+        Dim m, n, iChk2, iChk1 As Integer
         ' Any button but the left cancels. The rectangle is discarded and a move in progress is
         ' written back to its origin.
         If e.Button <> Windows.Forms.MouseButtons.Left Then
@@ -61,8 +61,8 @@ Partial Public Class main
             Refresh()
             Exit Sub
         End If
-        _mouseUpCellX = iX
-        _mouseUpCellY = iY
+        iUpX = iX
+        iUpY = iY
         Select Case iMouseState
             Case 0
                 ' Sort the corners so the rectangle works whichever way it was dragged.
@@ -92,7 +92,7 @@ Partial Public Class main
                 ' Parses as (ModifierKeys = Keys.Control) = 0, true unless Ctrl is the only
                 ' modifier. A release on the press cell then replaces the selection with that one
                 ' cell.
-                If Control.ModifierKeys = Keys.Control = 0 And iDownX = _mouseUpCellX And iDownY = _mouseUpCellY Then
+                If Control.ModifierKeys = Keys.Control = 0 And iDownX = iUpX And iDownY = iUpY Then
                     For j = 0 To 19
                         For i = 0 To 19
                             iSel(i, j) = 0
@@ -125,30 +125,30 @@ Partial Public Class main
                 iMouseState = 0
                 Refresh()
             Case 2
-                Ret = 0
-                p = 0
+                iChk1 = 0
+                iChk2 = 0
                 ' Each target is the buffer cell shifted by the cursor's cell movement. E.g. press
-                ' at (5,5), release at (7,5), origin (4,4): buffer (0,0) lands on (6,4). p flags
-                ' any buffer cell off the grid, even an empty one. Ret flags a non-empty cell
+                ' at (5,5), release at (7,5), origin (4,4): buffer (0,0) lands on (6,4). iChk2 flags
+                ' any buffer cell off the grid, even an empty one. iChk1 flags a non-empty cell
                 ' landing on a non-empty one.
                 For j = 0 To iMoveSizeY - 1
                     For i = 0 To iMoveSizeX - 1
-                        If 0 <= _mouseUpCellX + (iMoveX1 - iDownX) + i And _mouseUpCellX + (iMoveX1 - iDownX) + i < 20 And 0 <= _mouseUpCellY + (iMoveY1 - iDownY) + j And _mouseUpCellY + (iMoveY1 - iDownY) + j < 20 Then
-                            If iType(_mouseUpCellX + (iMoveX1 - iDownX) + i, _mouseUpCellY + (iMoveY1 - iDownY) + j) <> 0 And iMoveType(i, j) <> 0 Then
-                                Ret = -1
+                        If 0 <= iUpX + (iMoveX1 - iDownX) + i And iUpX + (iMoveX1 - iDownX) + i < 20 And 0 <= iUpY + (iMoveY1 - iDownY) + j And iUpY + (iMoveY1 - iDownY) + j < 20 Then
+                            If iType(iUpX + (iMoveX1 - iDownX) + i, iUpY + (iMoveY1 - iDownY) + j) <> 0 And iMoveType(i, j) <> 0 Then
+                                iChk1 = -1
                             End If
                         Else
-                            p = -1
+                            iChk2 = -1
                         End If
                     Next
                 Next
                 ' Starts at Yes so the overlap prompt shows only after any off-grid prompt was
                 ' accepted.
                 m = MsgBoxResult.Yes
-                If m = MsgBoxResult.Yes And p = -1 Then
+                If m = MsgBoxResult.Yes And iChk2 = -1 Then
                     m = MsgBox(My.Resources.String1.ToString, MsgBoxStyle.YesNo)
                 End If
-                If m = MsgBoxResult.Yes And Ret = -1 Then
+                If m = MsgBoxResult.Yes And iChk1 = -1 Then
                     m = MsgBox(My.Resources.String2.ToString, MsgBoxStyle.YesNo)
                 End If
                 If m = MsgBoxResult.No Then
@@ -175,13 +175,13 @@ Partial Public Class main
                         ' Empty buffer cells leave the target untouched, and off-grid blocks are
                         ' discarded.
                         If iMoveType(i, j) <> 0 Then
-                            If 0 <= _mouseUpCellX + (iMoveX1 - iDownX) + i And _mouseUpCellX + (iMoveX1 - iDownX) + i < 20 And 0 <= _mouseUpCellY + (iMoveY1 - iDownY) + j And _mouseUpCellY + (iMoveY1 - iDownY) + j < 20 Then
-                                iType(_mouseUpCellX + (iMoveX1 - iDownX) + i, _mouseUpCellY + (iMoveY1 - iDownY) + j) = iMoveType(i, j)
-                                iYes(_mouseUpCellX + (iMoveX1 - iDownX) + i, _mouseUpCellY + (iMoveY1 - iDownY) + j) = iMoveYes(i, j)
-                                iNo(_mouseUpCellX + (iMoveX1 - iDownX) + i, _mouseUpCellY + (iMoveY1 - iDownY) + j) = iMoveNo(i, j)
-                                iData1(_mouseUpCellX + (iMoveX1 - iDownX) + i, _mouseUpCellY + (iMoveY1 - iDownY) + j) = iMoveData1(i, j)
-                                iData2(_mouseUpCellX + (iMoveX1 - iDownX) + i, _mouseUpCellY + (iMoveY1 - iDownY) + j) = iMoveData2(i, j)
-                                iSel(_mouseUpCellX + (iMoveX1 - iDownX) + i, _mouseUpCellY + (iMoveY1 - iDownY) + j) = iMoveSel(i, j)
+                            If 0 <= iUpX + (iMoveX1 - iDownX) + i And iUpX + (iMoveX1 - iDownX) + i < 20 And 0 <= iUpY + (iMoveY1 - iDownY) + j And iUpY + (iMoveY1 - iDownY) + j < 20 Then
+                                iType(iUpX + (iMoveX1 - iDownX) + i, iUpY + (iMoveY1 - iDownY) + j) = iMoveType(i, j)
+                                iYes(iUpX + (iMoveX1 - iDownX) + i, iUpY + (iMoveY1 - iDownY) + j) = iMoveYes(i, j)
+                                iNo(iUpX + (iMoveX1 - iDownX) + i, iUpY + (iMoveY1 - iDownY) + j) = iMoveNo(i, j)
+                                iData1(iUpX + (iMoveX1 - iDownX) + i, iUpY + (iMoveY1 - iDownY) + j) = iMoveData1(i, j)
+                                iData2(iUpX + (iMoveX1 - iDownX) + i, iUpY + (iMoveY1 - iDownY) + j) = iMoveData2(i, j)
+                                iSel(iUpX + (iMoveX1 - iDownX) + i, iUpY + (iMoveY1 - iDownY) + j) = iMoveSel(i, j)
                             End If
                         End If
                     Next

@@ -98,8 +98,8 @@ Partial Public Class main
     '------ 拡大表示用オフセット ------
     Dim iDownX As Integer
     Dim iDownY As Integer
-    Dim _mouseUpCellX As Integer
-    Dim _mouseUpCellY As Integer
+    Dim iUpX As Integer
+    Dim iUpY As Integer
     Dim iRectDownX As Integer
     Dim iRectDownY As Integer
     Dim iRectUpX As Integer
