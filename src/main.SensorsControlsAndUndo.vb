@@ -7,7 +7,7 @@ Partial Public Class main
 
     Private Sub AnalogDataShow(ByVal sdata As String)
         Dim sVal, sDispVal As String
-        Dim i(8) As String
+        Dim sSensor(8) As String
         sDispVal = ""
 
         ' Only a 21-character frame starting with "A0" is decoded. Anything else, including the
@@ -19,10 +19,10 @@ Partial Public Class main
 
             ' Characters 18-19 are the battery voltage in tenths, e.g. "48" shows as "4.8V". From
             ' 45 upward the extra String88 text is appended.
-            Dim val As Integer = Integer.Parse(sdata.Substring(18, 2))
+            Dim iVolt As Integer = Integer.Parse(sdata.Substring(18, 2))
 
 
-            If val < 45 Then
+            If iVolt < 45 Then
                 sDispVal = sDispVal & My.Resources.Resources.String85.ToString() & sdata.Substring(18, 1) & "." & sdata.Substring(19, 1) & "V "
             Else
                 sDispVal = sDispVal & My.Resources.Resources.String85.ToString() & sdata.Substring(18, 1) & "." & sdata.Substring(19, 1) & "V " & My.Resources.Resources.String88.ToString()
@@ -31,10 +31,10 @@ Partial Public Class main
             ' Body types 0, 3 and 4 read only four sensors from characters 10-17, so the upper
             ' four stay "00". Types 1 and 2 read eight from characters 2-17. Any other type shows
             ' only the voltage.
-            i(7) = "00"
-            i(6) = "00"
-            i(5) = "00"
-            i(4) = "00"
+            sSensor(7) = "00"
+            sSensor(6) = "00"
+            sSensor(5) = "00"
+            sSensor(4) = "00"
 
             Select Case sBODY_TYPE
                 Case "0", "3", "4"
@@ -43,65 +43,65 @@ Partial Public Class main
                     ' "0" is dropped, so ":0" shows 100, "07" shows 7 and "45" shows 45.
                     If sVal = ":" Then sVal = "10"
                     If sVal = "0" Then sVal = ""
-                    i(3) = sVal & sdata.Substring(11, 1)
-                    sDispVal = sDispVal & My.Resources.Resources.String_LeftEnd.ToString() & "=" & i(3) & "% "
+                    sSensor(3) = sVal & sdata.Substring(11, 1)
+                    sDispVal = sDispVal & My.Resources.Resources.String_LeftEnd.ToString() & "=" & sSensor(3) & "% "
                     sVal = sdata.Substring(12, 1)
                     If sVal = ":" Then sVal = "10"
                     If sVal = "0" Then sVal = ""
-                    i(2) = sVal & sdata.Substring(13, 1)
-                    sDispVal = sDispVal & My.Resources.Resources.String_LeftSecond.ToString() & "=" & i(2) & "% "
+                    sSensor(2) = sVal & sdata.Substring(13, 1)
+                    sDispVal = sDispVal & My.Resources.Resources.String_LeftSecond.ToString() & "=" & sSensor(2) & "% "
                     sVal = sdata.Substring(14, 1)
                     If sVal = ":" Then sVal = "10"
                     If sVal = "0" Then sVal = ""
-                    i(1) = sVal & sdata.Substring(15, 1)
-                    sDispVal = sDispVal & My.Resources.Resources.String_RightSecond.ToString() & "=" & i(1) & "% "
+                    sSensor(1) = sVal & sdata.Substring(15, 1)
+                    sDispVal = sDispVal & My.Resources.Resources.String_RightSecond.ToString() & "=" & sSensor(1) & "% "
                     sVal = sdata.Substring(16, 1)
                     If sVal = ":" Then sVal = "10"
                     If sVal = "0" Then sVal = ""
-                    i(0) = sVal & sdata.Substring(17, 1)
-                    sDispVal = sDispVal & My.Resources.Resources.String_RightEnd.ToString() & "=" & i(0) & "% "
+                    sSensor(0) = sVal & sdata.Substring(17, 1)
+                    sDispVal = sDispVal & My.Resources.Resources.String_RightEnd.ToString() & "=" & sSensor(0) & "% "
 
                 Case "1", "2"
                     sVal = sdata.Substring(2, 1)
                     If sVal = ":" Then sVal = "10"
                     If sVal = "0" Then sVal = ""
-                    i(7) = sVal & sdata.Substring(3, 1)
-                    sDispVal = sDispVal & "bit7=" & i(7) & "% "
+                    sSensor(7) = sVal & sdata.Substring(3, 1)
+                    sDispVal = sDispVal & "bit7=" & sSensor(7) & "% "
                     sVal = sdata.Substring(4, 1)
                     If sVal = ":" Then sVal = "10"
                     If sVal = "0" Then sVal = ""
-                    i(6) = sVal & sdata.Substring(5, 1)
-                    sDispVal = sDispVal & "bit6=" & i(6) & "% "
+                    sSensor(6) = sVal & sdata.Substring(5, 1)
+                    sDispVal = sDispVal & "bit6=" & sSensor(6) & "% "
                     sVal = sdata.Substring(6, 1)
                     If sVal = ":" Then sVal = "10"
                     If sVal = "0" Then sVal = ""
-                    i(5) = sVal & sdata.Substring(7, 1)
-                    sDispVal = sDispVal & "bit5=" & i(5) & "% "
+                    sSensor(5) = sVal & sdata.Substring(7, 1)
+                    sDispVal = sDispVal & "bit5=" & sSensor(5) & "% "
                     sVal = sdata.Substring(8, 1)
                     If sVal = ":" Then sVal = "10"
                     If sVal = "0" Then sVal = ""
-                    i(4) = sVal & sdata.Substring(9, 1)
-                    sDispVal = sDispVal & "bit4=" & i(4) & "% "
+                    sSensor(4) = sVal & sdata.Substring(9, 1)
+                    sDispVal = sDispVal & "bit4=" & sSensor(4) & "% "
                     sVal = sdata.Substring(10, 1)
                     If sVal = ":" Then sVal = "10"
                     If sVal = "0" Then sVal = ""
-                    i(3) = sVal & sdata.Substring(11, 1)
-                    sDispVal = sDispVal & "bit3=" & i(3) & "% "
+                    sSensor(3) = sVal & sdata.Substring(11, 1)
+                    sDispVal = sDispVal & "bit3=" & sSensor(3) & "% "
                     sVal = sdata.Substring(12, 1)
                     If sVal = ":" Then sVal = "10"
                     If sVal = "0" Then sVal = ""
-                    i(2) = sVal & sdata.Substring(13, 1)
-                    sDispVal = sDispVal & "bit2=" & i(2) & "% "
+                    sSensor(2) = sVal & sdata.Substring(13, 1)
+                    sDispVal = sDispVal & "bit2=" & sSensor(2) & "% "
                     sVal = sdata.Substring(14, 1)
                     If sVal = ":" Then sVal = "10"
                     If sVal = "0" Then sVal = ""
-                    i(1) = sVal & sdata.Substring(15, 1)
-                    sDispVal = sDispVal & "bit1=" & i(1) & "% "
+                    sSensor(1) = sVal & sdata.Substring(15, 1)
+                    sDispVal = sDispVal & "bit1=" & sSensor(1) & "% "
                     sVal = sdata.Substring(16, 1)
                     If sVal = ":" Then sVal = "10"
                     If sVal = "0" Then sVal = ""
-                    i(0) = sVal & sdata.Substring(17, 1)
-                    sDispVal = sDispVal & "bit0=" & i(0) & "% "
+                    sSensor(0) = sVal & sdata.Substring(17, 1)
+                    sDispVal = sDispVal & "bit0=" & sSensor(0) & "% "
 
             End Select
             ToolStripStatusLabel2.Text = sDispVal
@@ -117,17 +117,13 @@ Partial Public Class main
     ''' </summary>
     Shared Function GetSettingPath() As String
 
-        Dim settingPath As String
-        settingPath = Path.Combine( _
+        Return Path.Combine( _
                 Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), _
                 System.Windows.Forms.Application.CompanyName & "\" & My.Application.Info.AssemblyName)
-
-        Return settingPath
     End Function
 
     Shared Function get_com_no() As Integer
         Dim i As Integer
-        Dim str As String
 
         ' In manual mode sComport holds "COM" plus digits, e.g. "COM12" gives 12.
         If sCOM_AUTO = "0" Then
@@ -135,10 +131,9 @@ Partial Public Class main
         Else
             ' In auto mode the port is found by device name; -1 means not found and leaves
             ' sComport unchanged.
-            str = "USB Serial Port"
-            i = searchComName(str)
+            i = searchComName("USB Serial Port")
             If i <> -1 Then
-                sComport = "COM" & Integer.Parse(i)
+                sComport = "COM" & i
             End If
             Return i
         End If
@@ -223,13 +218,10 @@ Partial Public Class main
         NumericUpDown_RUN_PWM_R.Select(0, len)
     End Sub
 
-    ''' <summary>
-    ''' Despite its name this runs on LostFocus, together with NumericUpDown_RUN_PWM_L_LostFocus.
-    ''' </summary>
-    Private Sub NumericUpDown_RUN_PWM_L_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown_RUN_PWM_L.LostFocus
+    Private Sub NumericUpDown_RUN_PWM_L_LostFocusSave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown_RUN_PWM_L.LostFocus
         sRUN_PWM_L = NumericUpDown_RUN_PWM_L.Text
     End Sub
-    Private Sub NumericUpDown_RUN_PWM_R_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown_RUN_PWM_R.LostFocus
+    Private Sub NumericUpDown_RUN_PWM_R_LostFocusSave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown_RUN_PWM_R.LostFocus
         sRUN_PWM_R = NumericUpDown_RUN_PWM_R.Text
     End Sub
 
@@ -274,7 +266,7 @@ Partial Public Class main
         Me.Text = s
 
     End Sub
-    Private Sub LogGetToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_logGet.Click
+    Private Sub mnu_logGet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_logGet.Click
         ' DoEvents keeps the UI running while waiting for the current receive to finish, so other
         ' handlers can run during this loop.
         While iCommDataRecv = 1
@@ -343,7 +335,7 @@ Partial Public Class main
     ''' stop the recursion. Example: Value 50 after the wheel with step 3 gives 47, kept within
     ''' 0..100.
     ''' </summary>
-    Private Sub NumericUpDown_RUN_PWM_L_ValueChanged1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown_RUN_PWM_L.ValueChanged
+    Private Sub NumericUpDown_RUN_PWM_L_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown_RUN_PWM_L.ValueChanged
         Dim i As Integer
         If iNumericUpDown_RUN_PWM_L_MouseWheel <> 0 Then
             i = Decimal.Subtract(NumericUpDown_RUN_PWM_L.Value, iNumericUpDown_RUN_PWM_L_MouseWheel)
@@ -354,7 +346,7 @@ Partial Public Class main
         End If
     End Sub
 
-    Private Sub NumericUpDown_RUN_PWM_R_ValueChanged1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown_RUN_PWM_R.ValueChanged
+    Private Sub NumericUpDown_RUN_PWM_R_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown_RUN_PWM_R.ValueChanged
         Dim i As Integer
         If iNumericUpDown_RUN_PWM_R_MouseWheel <> 0 Then
             i = Decimal.Subtract(NumericUpDown_RUN_PWM_R.Value, iNumericUpDown_RUN_PWM_R_MouseWheel)
@@ -520,12 +512,12 @@ Partial Public Class main
                     If work(x, y) = -1 Then
                         ix = x
                         iy = y
-                        GoTo Aa
+                        GoTo FirstFound
                     End If
                 Next
             Next
         End If
-Aa:
+FirstFound:
         x = ix
         y = iy
 
