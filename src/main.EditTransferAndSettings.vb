@@ -11,7 +11,7 @@ Partial Public Class main
     '印刷
     ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
     Private Sub pd_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
-        Dim i, ix, iy, iPageX, iPageY, ixx, iyy As Integer
+        Dim ix, iy, iPageX, iPageY, ixx, iyy As Integer
         Dim sStr As String = ""
         Dim fo As Font
         Dim fm As StringFormat = StringFormat.GenericTypographic
@@ -128,7 +128,6 @@ Partial Public Class main
                     iData1(iClipX1 + ix, iClipY1 + iy) = 0
                     iData2(iClipX1 + ix, iClipY1 + iy) = 0
                     iSel(iClipX1 + ix, iClipY1 + iy) = 0
-                    iSel(iClipX1 + ix, iClipY1 + iy) = 0
                 Else
                     iClipType(ix, iy) = 0
                     iClipYes(ix, iy) = 0
@@ -201,7 +200,7 @@ Partial Public Class main
     '貼付け
     ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
     Private Sub ButtonPaste_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonPaste.Click
-        Dim i, ix, iy, iPx, iPy As Integer
+        Dim i, ix, iy As Integer
         Dim iChk1, iChk2 As Integer
         Dim iAx, iAy As Integer
         Dim iSelCnt As Integer = 0
@@ -238,9 +237,9 @@ Partial Public Class main
             Next ix
         Next iy
 
-        ' 6 is vbYes, so when there is no conflict neither prompt is shown and the paste goes
+        ' Starting at vbYes, when there is no conflict neither prompt is shown and the paste goes
         ' ahead.
-        i = 6
+        i = vbYes
         If i = vbYes And iChk2 = -1 Then
             i = MsgBox(My.Resources.String47.ToString, MsgBoxStyle.YesNo)
         End If
@@ -286,7 +285,7 @@ Partial Public Class main
         Dim iSx2 As Integer = -1
         Dim iSy1 As Integer = 20
         Dim iSy2 As Integer = -1
-        Dim iBackX, iBackY As Integer
+        Dim iSizeX, iSizeY As Integer
         Dim iiSel As Integer = 0
 
         For iy = 0 To 19
@@ -305,11 +304,11 @@ Partial Public Class main
             Exit Sub
         End If
 
-        iBackX = iSx2 - iSx1 + 1
-        iBackY = iSy2 - iSy1 + 1
+        iSizeX = iSx2 - iSx1 + 1
+        iSizeY = iSy2 - iSy1 + 1
 
-        For iy = 0 To iBackY - 1
-            For ix = 0 To iBackX - 1
+        For iy = 0 To iSizeY - 1
+            For ix = 0 To iSizeX - 1
                 If iSel(iSx1 + ix, iSy1 + iy) = -1 Then
                     iType(iSx1 + ix, iSy1 + iy) = 0
                     iYes(iSx1 + ix, iSy1 + iy) = 0
@@ -376,7 +375,7 @@ Partial Public Class main
     ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
     Public Shared Function GetShortPath(ByVal path As String) As String
         Dim sb As New StringBuilder(1023)
-        Dim l As Integer = GetShortPathName(path, sb, sb.Capacity)
+        GetShortPathName(path, sb, sb.Capacity)
         Return sb.ToString()
     End Function
 
@@ -430,7 +429,7 @@ Partial Public Class main
         Try
             ' A failure to create the folder is ignored; the open below then fails and the earlier
             ' values stay.
-            Dim di As IO.DirectoryInfo = System.IO.Directory.CreateDirectory(GetSettingPath())
+            System.IO.Directory.CreateDirectory(GetSettingPath())
         Catch
         End Try
 
@@ -579,8 +578,8 @@ Partial Public Class main
     'タイマー
     ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
     Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-        Static StaticValueTwo As Integer = 0
-        Static StaticValueThree As Integer = 0
+        Static iComSearchTick As Integer = 0
+        Static iComMissTick As Integer = 0
         Dim iComNo As Integer
         Dim sBuf As String
 
@@ -600,14 +599,14 @@ Partial Public Class main
         If SerialPort1.IsOpen = False Then
             'COMポートが開いていない時、COMポートをみつけに行く
             iComNo = get_com_no()
-            StaticValueTwo += 1
+            iComSearchTick += 1
             If iComNo = -1 Then
-                StaticValueThree = StaticValueTwo
+                iComMissTick = iComSearchTick
             End If
             ' The port opens only after get_com_no has returned a port on four ticks in a row. A
-            ' miss stores the tick count in StaticValueThree, so after a miss at tick 7 the
+            ' miss stores the tick count in iComMissTick, so after a miss at tick 7 the
             ' earliest open is tick 11; from start-up with no miss it is tick 4.
-            If iComNo <> -1 And StaticValueTwo >= StaticValueThree + 4 Then
+            If iComNo <> -1 And iComSearchTick >= iComMissTick + 4 Then
                 Try
                     SerialPort1.PortName = "COM" & iComNo.ToString
                     ' 38400 baud, 8 data bits, no parity, one stop bit. The 1000 ms ReadTimeout
@@ -618,8 +617,8 @@ Partial Public Class main
                     SerialPort1.StopBits = StopBits.One
                     SerialPort1.ReadTimeout = 1000
                     SerialPort1.Open()
-                    StaticValueTwo = 0
-                    StaticValueThree = 0
+                    iComSearchTick = 0
+                    iComMissTick = 0
                 Catch
                     ' A failed open closes the port and keeps the counters, so the next tick tries
                     ' again.
