@@ -101,20 +101,20 @@ Public Class motor
     Private Sub motor_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = New System.Drawing.Icon(My.Application.Info.DirectoryPath & sIconFilename)
 
-        Dim e1 As New DataTable("combTableY")
+        Dim combTableY As New DataTable("combTableY")
 
         Me.AcceptButton = CommandOk
         Me.CancelButton = CommandCancel
 
-        e1.Columns.Add("NAME", GetType(String))
+        combTableY.Columns.Add("NAME", GetType(String))
         ' The selected row index is saved as iYes, so this order fixes the stored values: 0 Right,
         ' 1 Down, 2 Left, 3 Up. Reordering the rows changes the meaning of existing blocks.
-        e1.Rows.Add(New Object() {My.Resources.String_Right.ToString()})
-        e1.Rows.Add(New Object() {My.Resources.String_Down.ToString()})
-        e1.Rows.Add(New Object() {My.Resources.String_Left.ToString()})
-        e1.Rows.Add(New Object() {My.Resources.String_Up.ToString()})
+        combTableY.Rows.Add(New Object() {My.Resources.String_Right.ToString()})
+        combTableY.Rows.Add(New Object() {My.Resources.String_Down.ToString()})
+        combTableY.Rows.Add(New Object() {My.Resources.String_Left.ToString()})
+        combTableY.Rows.Add(New Object() {My.Resources.String_Up.ToString()})
         ComboYes.DisplayMember = "NAME"
-        ComboYes.DataSource = e1
+        ComboYes.DataSource = combTableY
 
         ' A cell holding any other block type is replaced by a fresh type 6 block with zero data.
         ' Nothing reaches the grid unless OK is pressed.
@@ -140,22 +140,22 @@ Public Class motor
     End Sub
 
     Private Sub Button_PWM_L_UP_MouseDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button_PWM_L_UP.MouseDown
-        Dim a As Long
-        Dim b As Long
-        Dim a_old As Long = 0
+        Dim dTime As Long
+        Dim dNow As Long
+        Dim dOld As Long = 0
 
         ' One step happens at once. While the left button stays down, steps repeat every 100 ms
         ' starting 600 ms after the press. DoEvents keeps the text box and preview updating during
         ' the loop.
-        a = GetTickCount()
+        dTime = GetTickCount()
         PWM_L_set(1, (1))
         While (Control.MouseButtons And MouseButtons.Left) = MouseButtons.Left
             Application.DoEvents()
 
-            If (GetTickCount() - a) >= 500 Then
-                b = GetTickCount() - a - 500
-                If (b - a_old) >= 100 Then
-                    a_old = b
+            If (GetTickCount() - dTime) >= 500 Then
+                dNow = GetTickCount() - dTime - 500
+                If (dNow - dOld) >= 100 Then
+                    dOld = dNow
                     PWM_L_set(1, (1))
                 End If
             End If
@@ -163,19 +163,19 @@ Public Class motor
     End Sub
 
     Private Sub Button_PWM_L_DOWN_MouseDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button_PWM_L_DOWN.MouseDown
-        Dim a As Long
-        Dim b As Long
-        Dim a_old As Long = 0
+        Dim dTime As Long
+        Dim dNow As Long
+        Dim dOld As Long = 0
 
-        a = GetTickCount()
+        dTime = GetTickCount()
         PWM_L_set(-1, (1))
         While (Control.MouseButtons And MouseButtons.Left) = MouseButtons.Left
             Application.DoEvents()
 
-            If (GetTickCount() - a) >= 500 Then
-                b = GetTickCount() - a - 500
-                If (b - a_old) >= 100 Then
-                    a_old = b
+            If (GetTickCount() - dTime) >= 500 Then
+                dNow = GetTickCount() - dTime - 500
+                If (dNow - dOld) >= 100 Then
+                    dOld = dNow
                     PWM_L_set(-1, (1))
                 End If
             End If
@@ -183,19 +183,19 @@ Public Class motor
     End Sub
 
     Private Sub Button_PWM_R_UP_MouseDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button_PWM_R_UP.MouseDown
-        Dim a As Long
-        Dim b As Long
-        Dim a_old As Long = 0
+        Dim dTime As Long
+        Dim dNow As Long
+        Dim dOld As Long = 0
 
-        a = GetTickCount()
+        dTime = GetTickCount()
         PWM_R_set(1, (1))
         While (Control.MouseButtons And MouseButtons.Left) = MouseButtons.Left
             Application.DoEvents()
 
-            If (GetTickCount() - a) >= 500 Then
-                b = GetTickCount() - a - 500
-                If (b - a_old) >= 100 Then
-                    a_old = b
+            If (GetTickCount() - dTime) >= 500 Then
+                dNow = GetTickCount() - dTime - 500
+                If (dNow - dOld) >= 100 Then
+                    dOld = dNow
                     PWM_R_set(1, (1))
                 End If
             End If
@@ -203,19 +203,19 @@ Public Class motor
     End Sub
 
     Private Sub Button_PWM_R_DOWN_MouseDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button_PWM_R_DOWN.MouseDown
-        Dim a As Long
-        Dim b As Long
-        Dim a_old As Long = 0
+        Dim dTime As Long
+        Dim dNow As Long
+        Dim dOld As Long = 0
 
-        a = GetTickCount()
+        dTime = GetTickCount()
         PWM_R_set(-1, (1))
         While (Control.MouseButtons And MouseButtons.Left) = MouseButtons.Left
             Application.DoEvents()
 
-            If (GetTickCount() - a) >= 500 Then
-                b = GetTickCount() - a - 500
-                If (b - a_old) >= 100 Then
-                    a_old = b
+            If (GetTickCount() - dTime) >= 500 Then
+                dNow = GetTickCount() - dTime - 500
+                If (dNow - dOld) >= 100 Then
+                    dOld = dNow
                     PWM_R_set(-1, (1))
                 End If
             End If
@@ -305,7 +305,7 @@ Public Class motor
                 ' text "7" plus one step gives 9, which is masked to 8.
                 pwm_L = pwm_L + data * 2
                 ' The unsuffixed &HFFFFFFFE is the Integer -2, so this clears only bit 0. Odd
-                ' negatives round down: -51 becomes -52 and is then clamped to -100. Both limits
+                ' negatives round down: -51 becomes -52. Both limits
                 ' are even, so the stored power always stays even.
                 pwm_L = pwm_L And (&HFFFFFFFE)
                 If pwm_L > 100 Then
