@@ -117,7 +117,7 @@ Public Class analog
         End If
         Picture1.Invalidate()
     End Sub
-    Private Sub NumericUpDown_Analog7_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown_Analog7.ValueChanged
+    Private Sub NumericUpDown_Analog7_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown_Analog7.ValueChanged
         ' Keeps the value within 0..100 so half of it (at most 50) fits the 6-bit field. Setting
         ' Value here raises this handler again with the clamped value.
         If NumericUpDown_Analog7.Value > 100 Then NumericUpDown_Analog7.Value = 100
@@ -130,7 +130,7 @@ Public Class analog
         iSubData1 = iSubData1 Or (((NumericUpDown_Analog7.Value / 2) << 24) And &H3E000000)
         Picture1.Invalidate()
     End Sub
-    Private Sub NumericUpDown_Analog6_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown_Analog6.ValueChanged
+    Private Sub NumericUpDown_Analog6_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown_Analog6.ValueChanged
         If NumericUpDown_Analog6.Value > 100 Then NumericUpDown_Analog6.Value = 100
         If NumericUpDown_Analog6.Value < 0 Then NumericUpDown_Analog6.Value = 0
         ' Clears the whole 6-bit threshold field before the new half-value is OR-ed in.
@@ -140,14 +140,14 @@ Public Class analog
         iSubData1 = iSubData1 Or ((NumericUpDown_Analog6.Value / 2) << 16)
         Picture1.Invalidate()
     End Sub
-    Private Sub NumericUpDown_Analog5_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown_Analog5.ValueChanged
+    Private Sub NumericUpDown_Analog5_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown_Analog5.ValueChanged
         If NumericUpDown_Analog5.Value > 100 Then NumericUpDown_Analog5.Value = 100
         If NumericUpDown_Analog5.Value < 0 Then NumericUpDown_Analog5.Value = 0
         iSubData1 = iSubData1 And &HFFFFC0FF
         iSubData1 = iSubData1 Or ((NumericUpDown_Analog5.Value / 2) << 8)
         Picture1.Invalidate()
     End Sub
-    Private Sub NumericUpDown_Analog4_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown_Analog4.ValueChanged
+    Private Sub NumericUpDown_Analog4_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown_Analog4.ValueChanged
         If NumericUpDown_Analog4.Value > 100 Then NumericUpDown_Analog4.Value = 100
         If NumericUpDown_Analog4.Value < 0 Then NumericUpDown_Analog4.Value = 0
         iSubData1 = iSubData1 And &HFFFFFFC0
@@ -155,28 +155,28 @@ Public Class analog
         iSubData1 = iSubData1 Or (NumericUpDown_Analog4.Value / 2)
         Picture1.Invalidate()
     End Sub
-    Private Sub NumericUpDown_Analog3_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown_Analog3.ValueChanged
+    Private Sub NumericUpDown_Analog3_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown_Analog3.ValueChanged
         If NumericUpDown_Analog3.Value > 100 Then NumericUpDown_Analog3.Value = 100
         If NumericUpDown_Analog3.Value < 0 Then NumericUpDown_Analog3.Value = 0
         iSubData2 = iSubData2 And &HC0FFFFFF
         iSubData2 = iSubData2 Or ((NumericUpDown_Analog3.Value / 2) << 24)
         Picture1.Invalidate()
     End Sub
-    Private Sub NumericUpDown_Analog2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown_Analog2.ValueChanged
+    Private Sub NumericUpDown_Analog2_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown_Analog2.ValueChanged
         If NumericUpDown_Analog2.Value > 100 Then NumericUpDown_Analog2.Value = 100
         If NumericUpDown_Analog2.Value < 0 Then NumericUpDown_Analog2.Value = 0
         iSubData2 = iSubData2 And &HFFC0FFFF
         iSubData2 = iSubData2 Or ((NumericUpDown_Analog2.Value / 2) << 16)
         Picture1.Invalidate()
     End Sub
-    Private Sub NumericUpDown_Analog1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown_Analog1.ValueChanged
+    Private Sub NumericUpDown_Analog1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown_Analog1.ValueChanged
         If NumericUpDown_Analog1.Value > 100 Then NumericUpDown_Analog1.Value = 100
         If NumericUpDown_Analog1.Value < 0 Then NumericUpDown_Analog1.Value = 0
         iSubData2 = iSubData2 And &HFFFFC0FF
         iSubData2 = iSubData2 Or ((NumericUpDown_Analog1.Value / 2) << 8)
         Picture1.Invalidate()
     End Sub
-    Private Sub NumericUpDown_Analog0_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown_Analog0.ValueChanged
+    Private Sub NumericUpDown_Analog0_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumericUpDown_Analog0.ValueChanged
         If NumericUpDown_Analog0.Value > 100 Then NumericUpDown_Analog0.Value = 100
         If NumericUpDown_Analog0.Value < 0 Then NumericUpDown_Analog0.Value = 0
         iSubData2 = iSubData2 And &HFFFFFFC0

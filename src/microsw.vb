@@ -129,9 +129,8 @@ Public Class microsw
     '----
 
     Private Sub Picture1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Picture1.Paint
-        Dim g As Graphics = e.Graphics
         ' Draws from the working values, not the grid, so the preview follows unsaved choices.
-        main.block_change(g, 0, 0, iSubType, iSubYes, iSubNo, iSubData1, iSubData2, False)
+        main.block_change(e.Graphics, 0, 0, iSubType, iSubYes, iSubNo, iSubData1, iSubData2, False)
 
     End Sub
 

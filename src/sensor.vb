@@ -84,12 +84,10 @@ Public Class sensor
 
     'Часть 2 - Обработка фокуса чекбоксов
     Private Sub checkBoxMask_Focus(ByVal [sender] As System.Object, ByVal e As System.EventArgs)
-        Dim Index, Index2 As Integer
-        Index2 = 0
+        Dim Index As Integer
         For Index = 0 To checkBoxMask.Length - 1
             If checkBoxMask(Index).Focused Then
                 checkBoxMask(Index).BackColor = SystemColors.InactiveCaption
-                Index2 = 1
             Else
                 checkBoxMask(Index).BackColor = SystemColors.Control
             End If
@@ -109,8 +107,8 @@ Public Class sensor
     Private Sub ComboYes_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ComboYes.SelectedIndexChanged
         ' The values are stored only when both directions are chosen and differ. Picking equal
         ' exits keeps the last valid pair while the combos show the new choice.
-        If (Not (CBool(ComboNo.SelectedIndex = -1)) And Not (CBool(ComboYes.SelectedIndex = -1))) Then
-            If (Not (CBool(ComboNo.SelectedIndex = ComboYes.SelectedIndex))) Then
+        If (Not (ComboNo.SelectedIndex = -1) And Not (ComboYes.SelectedIndex = -1)) Then
+            If (Not (ComboNo.SelectedIndex = ComboYes.SelectedIndex)) Then
                 iSubNo = ComboNo.SelectedIndex
                 iSubYes = ComboYes.SelectedIndex
             End If
@@ -119,8 +117,8 @@ Public Class sensor
     End Sub
 
     Private Sub ComboNo_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ComboNo.SelectedIndexChanged
-        If (Not (CBool(ComboNo.SelectedIndex = -1)) And Not (CBool(ComboYes.SelectedIndex = -1))) Then
-            If (Not (CBool(ComboNo.SelectedIndex = ComboYes.SelectedIndex))) Then
+        If (Not (ComboNo.SelectedIndex = -1) And Not (ComboYes.SelectedIndex = -1)) Then
+            If (Not (ComboNo.SelectedIndex = ComboYes.SelectedIndex)) Then
                 iSubNo = ComboNo.SelectedIndex
                 iSubYes = ComboYes.SelectedIndex
             End If
