@@ -9,7 +9,7 @@ Public Class getlog
     Private Declare Auto Function searchComName Lib "search_devicemanager.dll" (ByRef comName As String) As Integer
     Private Declare Function GetTickCount Lib "kernel32" () As Integer
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub getlog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = New Icon(My.Application.Info.DirectoryPath & sIconFilename)
 
         TextBox_Info.Text = ""
@@ -19,17 +19,17 @@ Public Class getlog
         Me.Text = My.Application.Info.AssemblyName
     End Sub
 
-    Private Sub Form1_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub getlog_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         flagEnd = 1
     End Sub
 
-    Private Sub Form1_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub getlog_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         If SerialPort1.IsOpen Then
             SerialPort1.Close()
         End If
     End Sub
 
-    Private Sub Form1_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+    Private Sub getlog_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         Dim tmp As String = Nothing
         Dim T_Get_Cmd As Long = Nothing
         Dim main_seq As Integer = Nothing
@@ -317,7 +317,7 @@ Public Class getlog
     Private Function CommConnect() As Integer
         ' Static, so it keeps its value between calls. The return is 1 while the port is open and
         ' 0 when no port is found or opening failed.
-        Static once As Integer = 0
+        Static iReady As Integer = 0
         Dim com_no As Integer
 
         com_no = -1
@@ -338,19 +338,19 @@ Public Class getlog
                     ' Drops bytes received before opening, so the first line read answers our own
                     ' request.
                     SerialPort1.DiscardInBuffer()
-                    once = 1
+                    iReady = 1
                 Catch
                     SerialPort1.Close()
-                    once = 0
+                    iReady = 0
                 End Try
             Else
-                once = 0
+                iReady = 0
             End If
         Else
-            once = 1
+            iReady = 1
         End If
 
-        CommConnect = once
+        CommConnect = iReady
 
     End Function
 

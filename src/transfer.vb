@@ -375,8 +375,7 @@ Public Class transfer
                     Case ("ja-JP") : sFilename = "r8c_writer.exe"
                     Case Else : sFilename = "r8c_writer_eng.exe"
                 End Select
-                Dim a As Integer
-                a = main.get_com_no()
+                main.get_com_no()
 
                 Dim p As System.Diagnostics.Process = _
                     System.Diagnostics.Process.Start( _
