@@ -46,7 +46,7 @@ Partial Public Class main
         iRectUpY = -1
         iOldX = -1
         iOldY = -1
-        iMouseState = 0
+        iMouseState = DefMouseNone
         iEditState = 0
         iScrollState = 0
 

@@ -415,7 +415,7 @@ Partial Public Class main
 		If e.Button <> Windows.Forms.MouseButtons.Left Then
 			Picture3.Enabled = False
 			Picture3.Visible = False
-			iMouseState = 0
+			iMouseState = DefMouseNone
 			Me.Refresh()
 			Exit Sub
 		End If
@@ -424,7 +424,7 @@ Partial Public Class main
 		' DefMouseIconDrop once the first handled move builds the ghost. A release or any other
 		' button returns it to 0.
 		Select Case iMouseState
-			Case 0 ' 通常
+			Case DefMouseNone ' 通常
 				iMouseState = DefMouseIconDrag
 				Me.Refresh()
 			Case DefMouseIconDrag ' ドラッグ中
@@ -470,7 +470,7 @@ Partial Public Class main
 		If e.Button <> Windows.Forms.MouseButtons.Left Then
 			Picture3.Enabled = False
 			Picture3.Visible = False
-			iMouseState = 0
+			iMouseState = DefMouseNone
 			Me.Refresh()
 			Exit Sub
 		End If
@@ -601,14 +601,14 @@ Partial Public Class main
 		If e.Button <> Windows.Forms.MouseButtons.Left Then
 			Picture3.Enabled = False
 			Picture3.Visible = False
-			iMouseState = 0
+			iMouseState = DefMouseNone
 			Me.Refresh()
 			Exit Sub
 		End If
 		Select Case iMouseState
 			Case DefMouseIconDrag ' ドラッグ中
 				' A release before any move got past the filter drops nothing.
-				iMouseState = 0
+				iMouseState = DefMouseNone
 				Me.Refresh()
 			Case DefMouseIconDrop ' ドロップ
 				Dim answer As Integer
@@ -627,7 +627,7 @@ Partial Public Class main
 				If answer = MsgBoxResult.No Then
 					Picture3.Enabled = False
 					Picture3.Visible = False
-					iMouseState = 0
+					iMouseState = DefMouseNone
 					Me.Refresh()
 					Exit Sub
 				End If
@@ -648,7 +648,7 @@ Partial Public Class main
 				iEditState = 1
 				Picture3.Enabled = False
 				Picture3.Visible = False
-				iMouseState = 0
+				iMouseState = DefMouseNone
 				Me.Refresh()
 		End Select
 	End Sub

@@ -515,7 +515,7 @@ Partial Public Class main
             iRectDownX = -1 : iRectDownY = -1 : iRectUpX = -1 : iRectUpY = -1
             ' In state 2 the move buffer is written back at iMoveX1/iMoveY1 before the state is
             ' reset.
-            If iMouseState = 2 Then
+            If iMouseState = DefMousePictureDrop Then
                 For iy = 0 To iMoveSizeY - 1
                     For ix = 0 To iMoveSizeX - 1
                         iType(iMoveX1 + ix, iMoveY1 + iy) = iMoveType(ix, iy)
@@ -529,7 +529,7 @@ Partial Public Class main
             End If
             Picture3.Enabled = False
             Picture3.Visible = False
-            iMouseState = 0
+            iMouseState = DefMouseNone
             Me.Refresh()
         End If
 

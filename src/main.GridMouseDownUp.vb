@@ -5,12 +5,12 @@ Partial Public Class main
         Dim i, j As Integer
         iDownX = iX
         iDownY = iY
-        If iMouseState = 0 Then
+        If iMouseState = DefMouseNone Then
             ' Only a press inside the block itself counts, not the arrow gap around it. E.g. with
             ' arrow width 8 and block width 32, cell 2 spans x strictly between 88 and 120.
             If DefArrowSizeX + (DefBlockSizeX + DefArrowSizeX) * iDownX < e.X And e.X < DefArrowSizeX + (DefBlockSizeX + DefArrowSizeX) * iDownX + DefBlockSizeX And DefArrowSizeY + (DefBlockSizeY + DefArrowSizeY) * iDownY < e.Y And e.Y < DefArrowSizeY + (DefBlockSizeY + DefArrowSizeY) * iDownY + DefBlockSizeY Then
                 If iSel(iDownX, iDownY) = -1 Then
-                    iMouseState = 1
+                    iMouseState = DefMousePictureDrag
                 Else
                     ' Starts a zero-size rectangle at the press point.
                     iRectDownX = e.X
@@ -43,7 +43,7 @@ Partial Public Class main
             iRectDownY = -1
             iRectUpX = -1
             iRectUpY = -1
-            If iMouseState = 2 Then
+            If iMouseState = DefMousePictureDrop Then
                 For j = 0 To iMoveSizeY - 1
                     For i = 0 To iMoveSizeX - 1
                         iType(iMoveX1 + i, iMoveY1 + j) = iMoveType(i, j)
@@ -57,14 +57,14 @@ Partial Public Class main
             End If
             Picture3.Enabled = 0
             Picture3.Visible = 0
-            iMouseState = 0
+            iMouseState = DefMouseNone
             Refresh()
             Exit Sub
         End If
         iUpX = iX
         iUpY = iY
         Select Case iMouseState
-            Case 0
+            Case DefMouseNone
                 ' Sort the corners so the rectangle works whichever way it was dragged.
                 If iRectDownX < iRectUpX Then
                     k = iRectDownX
@@ -105,7 +105,7 @@ Partial Public Class main
                 iRectUpX = -1
                 iRectUpY = -1
                 Refresh()
-            Case 1
+            Case DefMousePictureDrag
                 If Control.ModifierKeys = Keys.Control Then
                     iSel(iDownX, iDownY) = Not iSel(iDownX, iDownY)
                 Else
@@ -122,9 +122,9 @@ Partial Public Class main
                     Else
                     End If
                 End If
-                iMouseState = 0
+                iMouseState = DefMouseNone
                 Refresh()
-            Case 2
+            Case DefMousePictureDrop
                 iChk1 = 0
                 iChk2 = 0
                 ' Each target is the buffer cell shifted by the cursor's cell movement. E.g. press
@@ -164,7 +164,7 @@ Partial Public Class main
                     Next
                     Picture3.Enabled = 0
                     Picture3.Visible = 0
-                    iMouseState = 0
+                    iMouseState = DefMouseNone
                     Refresh()
                     Exit Sub
                 End If
@@ -189,7 +189,7 @@ Partial Public Class main
                 iEditState = 1
                 Picture3.Enabled = 0
                 Picture3.Visible = 0
-                iMouseState = 0
+                iMouseState = DefMouseNone
                 Refresh()
         End Select
     End Sub

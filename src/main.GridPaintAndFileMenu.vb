@@ -105,7 +105,7 @@ Partial Public Class main
         End If
 
         Select Case iMouseState
-            Case 0
+            Case DefMouseNone
                 ' The rubber band follows the pointer only after a press point was recorded; -1
                 ' means none.
                 If iRectDownX <> -1 And iRectDownY <> -1 Then
@@ -150,7 +150,7 @@ Partial Public Class main
                     Picture1.Top = (-(Picture1.Height - Picture2.Height)) * VScroll1.Value / 1000
                 End If
                 Refresh()
-            Case 1
+            Case DefMousePictureDrag
                 ' The box starts inverted (20 and -1), so the first selected cell sets both ends.
                 ' If nothing is selected, the sizes come out negative and the copy loops below do
                 ' nothing.
@@ -292,9 +292,9 @@ Partial Public Class main
                 Picture3.Enabled = True
                 Picture3.Visible = True
                 ' From here on each move only repositions Picture3.
-                iMouseState = 2
+                iMouseState = DefMousePictureDrop
                 Refresh()
-            Case 2
+            Case DefMousePictureDrop
                 ' Must match the placement made when the drag began.
                 Picture3.Left = Picture2.Left + Picture1.Left + e.X - (DefArrowSizeX + DefBlockSizeX / 2) - (DefArrowSizeX + DefBlockSizeX) * (iDownX - iMoveX1)
                 Picture3.Top = Picture2.Top + Picture1.Top + e.Y - (DefArrowSizeY + DefBlockSizeY / 2) - (DefArrowSizeY + DefBlockSizeY) * (iDownY - iMoveY1) - 25
