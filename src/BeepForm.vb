@@ -121,8 +121,8 @@ Public Class BeepForm
 
         ' Only a cell already of type 10 keeps its settings. Any other cell starts from type 10
         ' with every field zero, and its old block is replaced only if OK is pressed.
-        If iType(iX, iY) <> 10 Then
-            iSubType = 10
+        If iType(iX, iY) <> DefBeep Then
+            iSubType = DefBeep
             iSubYes = 0
             iSubNo = 0
             iSubData1 = 0

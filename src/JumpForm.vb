@@ -69,8 +69,8 @@ Public Class JumpForm
 
         ' This must run after the DataSource binding, which can raise SelectedIndexChanged and
         ' overwrite iSubData1. A cell of another type starts from zeros and becomes type 4 on OK.
-        If iType(iX, iY) <> 4 Then
-            iSubType = 4
+        If iType(iX, iY) <> DefJump Then
+            iSubType = DefJump
             iSubYes = 0
             iSubNo = 0
             iSubData1 = 0

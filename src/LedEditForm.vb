@@ -95,8 +95,8 @@ Public Class LedEditForm
         ComboYes.DataSource = combTableY
 
         ' A cell of any other type starts from defaults, so its old data never carries over.
-        If iType(iX, iY) <> 14 Then
-            iSubType = 14
+        If iType(iX, iY) <> DefLed Then
+            iSubType = DefLed
             iSubYes = 0
             iSubNo = 1
             iSubData1 = 0

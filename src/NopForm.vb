@@ -66,8 +66,8 @@ Partial Public Class NopForm
 
 		' Working copy: a cell that is not already type 2 starts as a fresh type 2 block with all
 		' values zero. Nothing reaches the grid until OK.
-		If iType(iX, iY) <> 2 Then
-			iSubType = 2
+		If iType(iX, iY) <> DefNop Then
+			iSubType = DefNop
 			iSubYes = 0
 			iSubNo = 0
 			iSubData1 = 0

@@ -477,8 +477,8 @@ Public Class analog
         ComboNo.SelectedIndex = -1
         ' Only a cell that already holds type 15 keeps its settings. Any other cell starts as a
         ' fresh block with Yes=0, No=1 and no inputs enabled.
-        If iType(iX, iY) <> 15 Then
-            iSubType = 15
+        If iType(iX, iY) <> DefAnalog Then
+            iSubType = DefAnalog
             iSubYes = 0
             iSubNo = 1
             iSubData1 = 0

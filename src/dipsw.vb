@@ -113,8 +113,8 @@ Public Class dipsw
 
         ' A cell that is not type 12 starts as a new switch: Yes goes right (0) and No goes down
         ' (1).
-        If iType(iX, iY) <> 12 Then
-            iSubType = 12
+        If iType(iX, iY) <> DefDipsw Then
+            iSubType = DefDipsw
             iSubYes = 0
             iSubNo = 1
             iSubData1 = 0    'Data1

@@ -90,8 +90,8 @@ Public Class label
         ' This must run after both DataSource bindings, which can raise SelectedIndexChanged and
         ' reset iSubData1 and iSubYes. A cell of another type starts from zeros and becomes type 3
         ' on OK.
-        If iType(iX, iY) <> 3 Then
-            iSubType = 3
+        If iType(iX, iY) <> DefLabel Then
+            iSubType = DefLabel
             iSubYes = 0
             iSubNo = 0
             iSubData1 = 0

@@ -404,51 +404,51 @@ Partial Public Class main
         ' variables, not from the double-click position in e. The indexes must already be within
         ' iType's bounds.
         Select Case iType(iX, iY)
-            Case 0
+            Case DefNone
                 'none
-            Case 1
+            Case DefStart
                 'start
                 start.ShowDialog()
-            Case 2
+            Case DefNop
                 'nop
                 NopForm.ShowDialog()
-            Case 3
+            Case DefLabel
                 'label
                 label.ShowDialog()
-            Case 4
+            Case DefJump
                 'jump if
                 JumpForm.ShowDialog()
-            Case 5
+            Case DefSensor
                 'sensor
                 sensor.ShowDialog()
-            Case 6
+            Case DefMotor
                 'motor
                 motor.ShowDialog()
-            Case 7
+            Case DefTimerSet
                 'timer set
                 timerset.ShowDialog()
-            Case 8
+            Case DefTimerCheck
                 'timer check
                 timercheck.ShowDialog()
-            Case 9
+            Case DefTimerSleep
                 'timer sleep
                 timersleep.ShowDialog()
-            Case 10
+            Case DefBeep
                 'beep
                 BeepForm.ShowDialog()
-            Case 11
+            Case DefMicrosw
                 'microsw
                 microsw.ShowDialog()
-            Case 12
+            Case DefDipsw
                 'dipsw
                 dipsw.ShowDialog()
-            Case 13
+            Case DefServo
                 'servo
                 servo.ShowDialog()
-            Case 14
+            Case DefLed
                 'led
                 LedEditForm.ShowDialog()
-            Case 15
+            Case DefAnalog
                 'analog sensor AD0 to AD3
                 analog.ShowDialog()
             Case Else

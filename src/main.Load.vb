@@ -250,22 +250,22 @@ Partial Public Class main
         ' Each Tag is a block type code and matches an index in bBlock. Button6 carries 15 and
         ' Button16 carries 0, so from Button6 on, palette position and type code differ. If a Tag
         ' changes, the matching bBlock index has to change with it.
-        Buttons(0).Tag = 1
-        Buttons(1).Tag = 2
-        Buttons(2).Tag = 3
-        Buttons(3).Tag = 4
-        Buttons(4).Tag = 5
-        Buttons(5).Tag = 15
-        Buttons(6).Tag = 6
-        Buttons(7).Tag = 13
-        Buttons(8).Tag = 7
-        Buttons(9).Tag = 8
-        Buttons(10).Tag = 9
-        Buttons(11).Tag = 10
-        Buttons(12).Tag = 12
-        Buttons(13).Tag = 11
-        Buttons(14).Tag = 14
-        Buttons(15).Tag = 0
+        Buttons(0).Tag = DefStart
+        Buttons(1).Tag = DefNop
+        Buttons(2).Tag = DefLabel
+        Buttons(3).Tag = DefJump
+        Buttons(4).Tag = DefSensor
+        Buttons(5).Tag = DefAnalog
+        Buttons(6).Tag = DefMotor
+        Buttons(7).Tag = DefServo
+        Buttons(8).Tag = DefTimerSet
+        Buttons(9).Tag = DefTimerCheck
+        Buttons(10).Tag = DefTimerSleep
+        Buttons(11).Tag = DefBeep
+        Buttons(12).Tag = DefDipsw
+        Buttons(13).Tag = DefMicrosw
+        Buttons(14).Tag = DefLed
+        Buttons(15).Tag = DefNone
 
         Dim i As Integer
         ' Each pass adds one more handler, so this wiring must run only once per form. A second

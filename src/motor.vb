@@ -118,8 +118,8 @@ Public Class motor
 
         ' A cell holding any other block type is replaced by a fresh type 6 block with zero data.
         ' Nothing reaches the grid unless OK is pressed.
-        If iType(iX, iY) <> 6 Then
-            iSubType = 6
+        If iType(iX, iY) <> DefMotor Then
+            iSubType = DefMotor
             iSubYes = 0
             iSubNo = 0
             iSubData1 = 0

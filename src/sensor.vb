@@ -281,8 +281,8 @@ Public Class sensor
         ComboNo.SelectedIndex = -1
 
         'Проверка правильности предопределенных настроек
-        If iType(iX, iY) <> 5 Then
-            iSubType = 5
+        If iType(iX, iY) <> DefSensor Then
+            iSubType = DefSensor
             iSubYes = 0
             iSubNo = 1
             iSubData1 = 0

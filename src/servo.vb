@@ -88,7 +88,7 @@ Public Class servo
 
         ' A cell already of type 13 is edited with its own values. Any other cell starts as type
         ' 13 with every value zero.
-        If iType(iX, iY) = 13 Then
+        If iType(iX, iY) = DefServo Then
             iSubType = iType(iX, iY)
             iSubYes = iYes(iX, iY)
             iSubNo = iNo(iX, iY)
@@ -96,7 +96,7 @@ Public Class servo
             iSubData2 = iData2(iX, iY)
             TextBox_Servo.Text = CStr(iSubData1)
         Else
-            iSubType = 13
+            iSubType = DefServo
             iSubYes = 0
             iSubNo = 0
             iSubData1 = 0

@@ -54,8 +54,8 @@ Public Class start
 
         ' A cell that is not type 1 starts over as a type 1 block with direction right and zeroed
         ' data, so saving always stores type 1.
-        If iType(iX, iY) <> 1 Then
-            iSubType = 1
+        If iType(iX, iY) <> DefStart Then
+            iSubType = DefStart
             iSubYes = 0
             iSubNo = 0
             iSubData1 = 0

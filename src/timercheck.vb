@@ -109,14 +109,14 @@ Public Class timercheck
 		' This must follow the DataSource bindings, whose change events already wrote 0 into
 		' iSubData2. Only a type 8 cell keeps its settings; any other starts as yes right, no
 		' down.
-		If iType(iX, iY) = 8 Then
+		If iType(iX, iY) = DefTimerCheck Then
 			iSubType = iType(iX, iY)
 			iSubYes = iYes(iX, iY)
 			iSubNo = iNo(iX, iY)
 			iSubData1 = iData1(iX, iY)
 			iSubData2 = iData2(iX, iY)
 		Else
-			iSubType = 8
+			iSubType = DefTimerCheck
 			iSubYes = 0
 			iSubNo = 1
 			iSubData1 = 0

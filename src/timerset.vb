@@ -59,8 +59,8 @@ Public Class timerset
         ComboYes.DataSource = combtableY
 
         ' Any other block type becomes a fresh type 7 with every field set to zero.
-        If iType(iX, iY) <> 7 Then
-            iSubType = 7
+        If iType(iX, iY) <> DefTimerSet Then
+            iSubType = DefTimerSet
             iSubYes = 0
             iSubNo = 0
             iSubData1 = 0

@@ -59,8 +59,8 @@ Public Class timersleep
         ComboYes.DataSource = combtableY
 
         ' Any other block type becomes a fresh type 9 with every field set to zero.
-        If iType(iX, iY) <> 9 Then
-            iSubType = 9
+        If iType(iX, iY) <> DefTimerSleep Then
+            iSubType = DefTimerSleep
             iSubYes = 0
             iSubNo = 0
             iSubData1 = 0
