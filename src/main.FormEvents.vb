@@ -276,9 +276,9 @@ Partial Public Class main
         If iEditState = 1 Then
             'YES/NO/CANCEL
             result = MsgBox(My.Resources.String3.ToString, MsgBoxStyle.YesNoCancel)
-            ' 6 and 2 are the MsgBox results for Yes and Cancel. Any other result, which is No,
-            ' falls through to ini_save without saving the program.
-            If result = 6 Then              'YES(SAVE)
+            ' Any other result, which is No, falls through to ini_save without saving the
+            ' program.
+            If result = MsgBoxResult.Yes Then              'YES(SAVE)
                 mnu_save_Click(sender, e)
                 'check save
                 If iEditState = 1 Then
@@ -286,7 +286,7 @@ Partial Public Class main
                     Timer1.Enabled = True
                     Exit Sub
                 End If
-            ElseIf result = 2 Then          'CANCEL
+            ElseIf result = MsgBoxResult.Cancel Then          'CANCEL
                 e.Cancel = True
                 Timer1.Enabled = True
                 Exit Sub
