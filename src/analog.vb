@@ -241,7 +241,7 @@ Public Class analog
         ' Body types 0, 3 and 4 show only inputs 3..0. The hidden inputs keep their bits in
         ' iSubData1, and those bits are still saved by OK.
         Select Case sBODY_TYPE
-            Case CStr(0), CStr(3), CStr(4)
+            Case BODY_TYPE_MINI, BODY_TYPE_RACER, BODY_TYPE_RACERA
                 Me.ComboCompare7.Visible = False
                 Me.ComboCompare6.Visible = False
                 Me.ComboCompare5.Visible = False
@@ -271,7 +271,7 @@ Public Class analog
                 Me.Label_Analog0.Top = Min_Top + 0
                 Me.ComboCompare0.Top = Min_Top + 16
                 Me.NumericUpDown_Analog0.Top = Min_Top + 43
-            Case CStr(1), CStr(2)
+            Case BODY_TYPE_MC, BODY_TYPE_OMNI
                 Me.ComboCompare7.Visible = True
                 Me.ComboCompare6.Visible = True
                 Me.ComboCompare5.Visible = True

@@ -23,8 +23,8 @@ Partial Public Class main
 
         ' Only body type "5" lays a white background first, and everything after is drawn over it.
         Select Case sBODY_TYPE
-            Case "0", "1", "2", "3", "4"
-            Case "5"
+            Case BODY_TYPE_MINI, BODY_TYPE_MC, BODY_TYPE_OMNI, BODY_TYPE_RACER, BODY_TYPE_RACERA
+            Case BODY_TYPE_RACERF
                 If (x = -1 And y = -1) Then
                     g.DrawImage(bWhite, 3, 3)
                 Else
@@ -39,7 +39,7 @@ Partial Public Class main
         Dim lineline As Integer = 0
 
         ' Skipped in the (-1, -1) case, which has no grid neighbours.
-        If sBODY_TYPE = "5" And x <> -1 And y <> -1 Then
+        If sBODY_TYPE = BODY_TYPE_RACERF And x <> -1 And y <> -1 Then
             If x > 0 Then
                 ' A left neighbour leads here when its yes exit is 0, which points right. Types 0
                 ' and 4 have no exits and are skipped. The line toward this cell's left side is
@@ -101,7 +101,7 @@ Partial Public Class main
         End If
         'ブロックの線
         Select Case sBODY_TYPE
-            Case "0", "1", "2", "3", "4"
+            Case BODY_TYPE_MINI, BODY_TYPE_MC, BODY_TYPE_OMNI, BODY_TYPE_RACER, BODY_TYPE_RACERA
                 ' In body types 0 to 4 the exits are arrows drawn in the gap beside the block.
                 Select Case typ
                     Case 0, 4
@@ -148,7 +148,7 @@ Partial Public Class main
                                 g.DrawImage(bArrowNo(no), CInt(DefBlockSizeX / 2 + x * (DefBlockSizeX + DefArrowSizeX)), y * (DefBlockSizeY + DefArrowSizeY))
                         End Select
                 End Select
-            Case "5"
+            Case BODY_TYPE_RACERF
                 Select Case typ
                     Case 0, 4
                     ' Body type "5" draws a line image inside the cell for each exit instead of an
@@ -188,7 +188,7 @@ Partial Public Class main
             g.DrawImage(bBlock(typ), 3, 3)
             ' In the (-1, -1) case a type 2 block has no neighbours to test, so all four lines are
             ' drawn.
-            If sBODY_TYPE = "5" And typ = 2 Then
+            If sBODY_TYPE = BODY_TYPE_RACERF And typ = 2 Then
                 g.DrawImage(bLine(0), 3, 3)
                 g.DrawImage(bLine(1), 3, 3)
                 g.DrawImage(bLine(2), 3, 3)
@@ -241,7 +241,7 @@ Partial Public Class main
                         work = "P"
                 End Select
                 Select Case sBODY_TYPE
-                    Case "5"
+                    Case BODY_TYPE_RACERF
                         Font = New Font("MS UI Gothic", 24, FontStyle.Bold)
                         If x = -1 And y = -1 Then
                             work_x = 24
@@ -303,7 +303,7 @@ Partial Public Class main
                         work = "P"
                 End Select
                 Select Case sBODY_TYPE
-                    Case "5"
+                    Case BODY_TYPE_RACERF
                         Font = New Font("MS UI Gothic", 24, FontStyle.Bold)
                         If x = -1 And y = -1 Then
                             work_x = 24
@@ -330,7 +330,7 @@ Partial Public Class main
                 End Select
             Case 5
                 Select Case sBODY_TYPE
-                    Case "0", "3", "4"
+                    Case BODY_TYPE_MINI, BODY_TYPE_RACER, BODY_TYPE_RACERA
                         ' Each of the four low bits is one sensor, from bit 3 down to 0. A set bit
                         ' in data1 draws the mask picture and wins over data2. Otherwise the data2
                         ' bit picks on or off.
@@ -355,7 +355,7 @@ Partial Public Class main
                                 End If
                             End If
                         Next loop_t
-                    Case "1", "2"
+                    Case BODY_TYPE_MC, BODY_TYPE_OMNI
                         ' These body types have eight sensors, bits 7 down to 0, with the same
                         ' rule.
                         For loop_t = 7 To 0 Step -1
@@ -380,7 +380,7 @@ Partial Public Class main
                             End If
                         Next loop_t
                         'センサー条件
-                    Case "5"
+                    Case BODY_TYPE_RACERF
                         If x = -1 And y = -1 Then
                             work = "0000"
                         Else
@@ -454,7 +454,7 @@ Partial Public Class main
                 Select Case sBODY_TYPE
                     ' The left speed is in data1 and the right in data2. They print as whole
                     ' numbers with digit grouping, so 1000 shows as "1,000".
-                    Case "0", "1"
+                    Case BODY_TYPE_MINI, BODY_TYPE_MC
                         'モーター情報
                         work = FormatNumber(CStr(data1), 0, TriState.True, TriState.False, TriState.True)
                         Font = New Font("MS UI Gothic", 9, FontStyle.Bold)
@@ -508,7 +508,7 @@ Partial Public Class main
                                 g.DrawImage(bMotorRightMinus((-1 * data2) \ 25), DefArrowSizeX + x * (DefBlockSizeX + DefArrowSizeX), DefArrowSizeY + y * (DefBlockSizeY + DefArrowSizeY))
                             End If
                         End If
-                    Case "3", "4"
+                    Case BODY_TYPE_RACER, BODY_TYPE_RACERA
                         '左
                         work = FormatNumber(CStr(data1), 0, TriState.True, TriState.False, TriState.True)
                         Font = New Font("MS UI Gothic", 9, FontStyle.Bold)
@@ -542,7 +542,7 @@ Partial Public Class main
                         If Not (x = -1) And Not (y = -1) Then
                             g.DrawString(work, Font, Brushes.Black, work_x, work_y, sf)
                         End If
-                    Case "5"
+                    Case BODY_TYPE_RACERF
                         '左
                         work = FormatNumber(CStr(data1), 0, TriState.True, TriState.False, TriState.True)
                         Font = New Font("MS UI Gothic", 9, FontStyle.Bold)
@@ -567,7 +567,7 @@ Partial Public Class main
                         End If
                         sf.FormatFlags = 0
                         g.DrawString(work, Font, Brushes.Black, work_x, work_y, sf)
-                    Case "2"
+                    Case BODY_TYPE_OMNI
                         ' In this body type bit 0 of data1 is a flag, not part of the speed. When
                         ' it is clear, the left value sits on the upper row (offset 19) and the
                         ' bMotor images are used. When it is set, the value moves to the lower row
@@ -705,7 +705,7 @@ Partial Public Class main
                     work = FormatNumber(CStr(1 + (data1 - 100) / 10), 1, TriState.True, TriState.False, TriState.True) & My.Resources.String84.ToString
                 End If
                 Select Case sBODY_TYPE
-                    Case "5"
+                    Case BODY_TYPE_RACERF
                         Font = New Font("MS UI Gothic", 9, FontStyle.Bold)
                         If x = -1 And y = -1 Then
                             work_x = 17
@@ -747,7 +747,7 @@ Partial Public Class main
                     work = FormatNumber(CStr(1 + (data1 - 100) / 10), 1, TriState.True, TriState.False, TriState.True) & My.Resources.String84.ToString
                 End If
                 Select Case sBODY_TYPE
-                    Case "5"
+                    Case BODY_TYPE_RACERF
                         ' data2 0 to 3 appends String_Greater, String_Less, String_Equal or
                         ' String_NotEqual. Other values append nothing.
                         Select Case data2
@@ -850,7 +850,7 @@ Partial Public Class main
                     work = FormatNumber(CStr(1 + (data1 - 100) / 10), 1, TriState.True, TriState.False, TriState.True) & My.Resources.String84.ToString
                 End If
                 Select Case sBODY_TYPE
-                    Case "5"
+                    Case BODY_TYPE_RACERF
                         Font = New Font("MS UI Gothic", 9, FontStyle.Bold)
                         If x = -1 And y = -1 Then
                             work_x = 17
@@ -990,7 +990,7 @@ Partial Public Class main
                         work = My.Resources.String_7C.ToString
                 End Select
                 Select Case sBODY_TYPE
-                    Case "5"
+                    Case BODY_TYPE_RACERF
                         Font = New Font("MS UI Gothic", 9, FontStyle.Bold)
                         If x = -1 And y = -1 Then
                             work_x = 21
@@ -1015,14 +1015,14 @@ Partial Public Class main
                 End Select
             Case 11
                 Select Case sBODY_TYPE
-                    Case "0", "3", "4"
+                    Case BODY_TYPE_MINI, BODY_TYPE_RACER, BODY_TYPE_RACERA
                         If x = -1 And y = -1 Then
                             ' data1 is used directly as the picture index.
                             g.DrawImage(bMicroswOnOff(data1), 3, 3)
                         Else
                             g.DrawImage(bMicroswOnOff(data1), DefArrowSizeX + x * (DefBlockSizeX + DefArrowSizeX), DefArrowSizeY + y * (DefBlockSizeY + DefArrowSizeY))
                         End If
-                    Case "1", "2"
+                    Case BODY_TYPE_MC, BODY_TYPE_OMNI
                         If x = -1 And y = -1 Then
                             g.DrawImage(bMicrosw2OnOff(data1), 3, 3)
                         Else
@@ -1049,7 +1049,7 @@ Partial Public Class main
                 Next loop_t
             Case 13
                 Select Case sBODY_TYPE
-                    Case "0", "1", "2"
+                    Case BODY_TYPE_MINI, BODY_TYPE_MC, BODY_TYPE_OMNI
                         work = FormatNumber(CStr(data1), 0, TriState.True, TriState.False, TriState.True)
                         Font = New Font("MS UI Gothic", 9, FontStyle.Bold)
                         If x = -1 And y = -1 Then
@@ -1069,7 +1069,7 @@ Partial Public Class main
                         Else
                             g.DrawImage(bServoAngle(CInt((data1 + 90) / 180 * 6)), DefArrowSizeX + x * (DefBlockSizeX + DefArrowSizeX), DefArrowSizeY + y * (DefBlockSizeY + DefArrowSizeY))
                         End If
-                    Case "3", "4"
+                    Case BODY_TYPE_RACER, BODY_TYPE_RACERA
                         work = FormatNumber(CStr(data1), 0, TriState.True, TriState.False, TriState.True) & "°"
                         Font = New Font("MS UI Gothic", 9, FontStyle.Bold)
                         If x = -1 And y = -1 Then
@@ -1139,7 +1139,7 @@ Partial Public Class main
                 g.DrawString(work, Font, Brushes.White, work_x, work_y, sf)
             Case 15
                 Select Case sBODY_TYPE
-                    Case "0", "3", "4"
+                    Case BODY_TYPE_MINI, BODY_TYPE_RACER, BODY_TYPE_RACERA
                         ' data2 holds four sensor conditions, one per byte from the top byte down.
                         ' In each byte the top two bits mark it in use and the low six bits hold
                         ' the value, shown doubled and padded to three characters. For example,
@@ -1213,7 +1213,7 @@ Partial Public Class main
                             End If
                             m = m << 8
                         Next loop_t
-                    Case "1", "2"
+                    Case BODY_TYPE_MC, BODY_TYPE_OMNI
                         ' Eight sensors are packed one per byte across data1 and data2. This first
                         ' row puts byte 3 and byte 1 of data1, then byte 3 and byte 1 of data2,
                         ' into m from the top byte down. Bit 24 is masked out of data1 because it

@@ -486,7 +486,7 @@ Partial Public Class main
 				
 				' When sBODY_TYPE is "5" the default exits are swapped: yes goes down and no goes
 				' right, instead of yes right and no down.
-				If sBODY_TYPE <> "5" Then ' 通常型
+				If sBODY_TYPE <> BODY_TYPE_RACERF Then ' 通常型
 					iMoveType(0, 0) = CType(Button.Tag, Integer)
 					iMoveYes(0, 0) = EN_TZ_YES_TYPE.EN_YES_RIGHT
 					iMoveNo(0, 0) = EN_TZ_NO_TYPE.EN_NO_DOWN
@@ -513,14 +513,14 @@ Partial Public Class main
 				Select Case iMoveType(X, Y)
 					Case 0 ' なにもしない
 					Case 4
-						If sBODY_TYPE <> "5" Then ' 通常型
+						If sBODY_TYPE <> BODY_TYPE_RACERF Then ' 通常型
 							Path.AddPolygon(New Point() {New Point(DefArrowSizeX + 8 + BlockNoX, DefArrowSizeY + 0 + BlockNoY), New Point(DefArrowSizeX + DefBlockSizeX - 8 + BlockNoX, DefArrowSizeY + 0 + BlockNoY), New Point(DefArrowSizeX + DefBlockSizeX + BlockNoX, DefArrowSizeY + 8 + BlockNoY), New Point(DefArrowSizeX + DefBlockSizeX + BlockNoX, DefArrowSizeY + DefBlockSizeY - 8 + BlockNoY), New Point(DefArrowSizeX + DefBlockSizeX - 8 + BlockNoX, DefArrowSizeY + DefBlockSizeY + BlockNoY), New Point(DefArrowSizeX + 8 + BlockNoX, DefArrowSizeY + DefBlockSizeY + BlockNoY), New Point(DefArrowSizeX + BlockNoX, DefArrowSizeY + DefBlockSizeY - 8 + BlockNoY), New Point(DefArrowSizeX + BlockNoX, DefArrowSizeY + 8 + BlockNoY)})
 						Else ' 表計算型
 							dxy = New Rectangle(BlockNoX, 0, DefBlockSizeX + BlockNoY, DefBlockSizeY)
 							Path.AddRectangle(dxy)
 						End If
 					Case 1, 2, 3, 6, 7, 9, 10, 13, 14 ' 判定
-						If sBODY_TYPE <> "5" Then ' 通常型
+						If sBODY_TYPE <> BODY_TYPE_RACERF Then ' 通常型
 							Path.AddPolygon(New Point() {New Point(DefArrowSizeX + 8 + BlockNoX, DefArrowSizeY + 0 + BlockNoY), New Point(DefArrowSizeX + DefBlockSizeX - 8 + BlockNoX, DefArrowSizeY + 0 + BlockNoY), New Point(DefArrowSizeX + DefBlockSizeX + BlockNoX, DefArrowSizeY + 8 + BlockNoY), New Point(DefArrowSizeX + DefBlockSizeX + BlockNoX, DefArrowSizeY + DefBlockSizeY - 8 + BlockNoY), New Point(DefArrowSizeX + DefBlockSizeX - 8 + BlockNoX, DefArrowSizeY + DefBlockSizeY + BlockNoY), New Point(DefArrowSizeX + 8 + BlockNoX, DefArrowSizeY + DefBlockSizeY + BlockNoY), New Point(DefArrowSizeX + BlockNoX, DefArrowSizeY + DefBlockSizeY - 8 + BlockNoY), New Point(DefArrowSizeX + BlockNoX, DefArrowSizeY + 8 + BlockNoY)})
 						Else ' 表計算型
 							dxy = New Rectangle(BlockNoX, 0, DefBlockSizeX + BlockNoY, DefBlockSizeY)
@@ -538,7 +538,7 @@ Partial Public Class main
 						End Select
 						Path.AddRectangle(dxy)
 					Case 5, 8, 11, 12, 15 ' 判定(ダブル)
-						If sBODY_TYPE <> "5" Then ' 通常型
+						If sBODY_TYPE <> BODY_TYPE_RACERF Then ' 通常型
 							Path.AddPolygon(New Point() {New Point(DefArrowSizeX + 8 + BlockNoX, DefArrowSizeY + 0 + BlockNoY), New Point(DefArrowSizeX + DefBlockSizeX - 8 + BlockNoX, DefArrowSizeY + 0 + BlockNoY), New Point(DefArrowSizeX + DefBlockSizeX + BlockNoX, DefArrowSizeY + 8 + BlockNoY), New Point(DefArrowSizeX + DefBlockSizeX + BlockNoX, DefArrowSizeY + DefBlockSizeY - 8 + BlockNoY), New Point(DefArrowSizeX + DefBlockSizeX - 8 + BlockNoX, DefArrowSizeY + DefBlockSizeY + BlockNoY), New Point(DefArrowSizeX + 8 + BlockNoX, DefArrowSizeY + DefBlockSizeY + BlockNoY), New Point(DefArrowSizeX + BlockNoX, DefArrowSizeY + DefBlockSizeY - 8 + BlockNoY), New Point(DefArrowSizeX + BlockNoX, DefArrowSizeY + 8 + BlockNoY)})
 						Else ' 表計算型
 							dxy = New Rectangle(BlockNoX, 0, DefBlockSizeX + BlockNoY, DefBlockSizeY)

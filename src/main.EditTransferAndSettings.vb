@@ -384,17 +384,17 @@ Partial Public Class main
     ''' </summary>
     Public Shared Function GetCarName() As String
         Dim sBody As String = ""
-        If sBODY_TYPE = "0" Then
+        If sBODY_TYPE = BODY_TYPE_MINI Then
             sBody = "ミニマイコンカー"
-        ElseIf sBODY_TYPE = "1" Then
+        ElseIf sBODY_TYPE = BODY_TYPE_MC Then
             sBody = "マイコンカー"
-        ElseIf sBODY_TYPE = "2" Then
+        ElseIf sBODY_TYPE = BODY_TYPE_OMNI Then
             sBody = "オムニホイール"
-        ElseIf sBODY_TYPE = "3" Then
+        ElseIf sBODY_TYPE = BODY_TYPE_RACER Then
             sBody = "マイコンレーサー"
-        ElseIf sBODY_TYPE = "4" Then
+        ElseIf sBODY_TYPE = BODY_TYPE_RACERA Then
             sBody = "マイコンレーサーAdvance"
-        ElseIf sBODY_TYPE = "5" Then
+        ElseIf sBODY_TYPE = BODY_TYPE_RACERF Then
             sBody = "ﾏｲｺﾝﾚｰｻｰ(ﾌﾛｰﾁｬｰﾄ版)"
         Else
             sBody = "不明"
@@ -421,7 +421,7 @@ Partial Public Class main
         sCOM_AUTO = "1"
         sSERVO_CENTER_TIME = "1.50"
         sSERVO_RIGHT_TIME = "2.00"
-        sBODY_TYPE = "5"
+        sBODY_TYPE = BODY_TYPE_RACERF
         sADVANCE_CENTER_AD = "512"
 
         get_ini_default()

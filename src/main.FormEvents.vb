@@ -18,7 +18,7 @@ Partial Public Class main
         ' makes its New Bitmap or New Icon call throw. An unknown sBODY_TYPE falls to Case Else,
         ' which keeps the sizes, images and button states from the previous activation.
         Select Case sBODY_TYPE
-            Case "0" 'Block_Commander, Programing, other.
+            Case BODY_TYPE_MINI 'Block_Commander, Programing, other.
                 DefBlockSizeX = 64
                 DefBlockSizeY = 64
                 DefArrowSizeX = 16
@@ -54,7 +54,7 @@ Partial Public Class main
                 Buttons(14).Visible = True
                 Buttons(7).Visible = True
                 Buttons(5).Visible = True
-            Case "5" 'Block_Commander, Programing, Racer-A3RoadFollower.
+            Case BODY_TYPE_RACERF 'Block_Commander, Programing, Racer-A3RoadFollower.
                 DefBlockSizeX = 64
                 DefBlockSizeY = 64
                 ' An arrow size of 1 leaves almost no gap, so flowchart blocks sit at a 65-pixel
@@ -96,7 +96,7 @@ Partial Public Class main
                 Buttons(14).Visible = False
                 Buttons(7).Visible = False
                 Buttons(5).Visible = False
-            Case "3" 'Block_Commander, Racer-A3RoadFollower.
+            Case BODY_TYPE_RACER 'Block_Commander, Racer-A3RoadFollower.
                 DefBlockSizeX = 64
                 DefBlockSizeY = 64
                 DefArrowSizeX = 16
@@ -132,7 +132,7 @@ Partial Public Class main
                 Buttons(14).Visible = False
                 Buttons(7).Visible = False
                 Buttons(5).Visible = True
-            Case "4" 'Block_Commander, Racer-A4AnalogFollower, Racer-A3RoadFollower.
+            Case BODY_TYPE_RACERA 'Block_Commander, Racer-A4AnalogFollower, Racer-A3RoadFollower.
                 DefBlockSizeX = 64
                 DefBlockSizeY = 64
                 DefArrowSizeX = 16
@@ -168,7 +168,7 @@ Partial Public Class main
                 Buttons(14).Visible = False
                 Buttons(7).Visible = True
                 Buttons(5).Visible = True
-            Case "1" 'Block_Commander, Programing, Racer-A1LineTracer, other.
+            Case BODY_TYPE_MC 'Block_Commander, Programing, Racer-A1LineTracer, other.
                 DefBlockSizeX = 64
                 DefBlockSizeY = 64
                 DefArrowSizeX = 16
@@ -200,7 +200,7 @@ Partial Public Class main
                 Buttons(14).Visible = True
                 Buttons(7).Visible = True
                 Buttons(5).Visible = True
-            Case "2" 'Block_Commander, Programing, Racer-A2Sumo.
+            Case BODY_TYPE_OMNI 'Block_Commander, Programing, Racer-A2Sumo.
                 DefBlockSizeX = 64
                 DefBlockSizeY = 64
                 DefArrowSizeX = 16

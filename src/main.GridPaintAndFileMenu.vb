@@ -218,7 +218,7 @@ Partial Public Class main
                         ' octagon with 8-pixel corners. Types 1, 2, 3, 6, 7, 9, 10, 13 and 14 add
                         ' a Yes tab. Types 5, 8, 11, 12 and 15 add Yes and No tabs. Type 4 has no
                         ' tab.
-                        If sBODY_TYPE = "5" Then
+                        If sBODY_TYPE = BODY_TYPE_RACERF Then
                             If iMoveType(mx, my) <> 0 Then
                                 Dim myPoints As Point() = New Point(3) {New Point(DefArrowSizeX + 0 + BlockNoX, DefArrowSizeY + 0 + BlockNoY), New Point(DefArrowSizeX + DefBlockSizeX + BlockNoX, DefArrowSizeY + 0 + BlockNoY), New Point(DefArrowSizeX + DefBlockSizeX + BlockNoX, DefArrowSizeY + DefBlockSizeY + BlockNoY), New Point(DefArrowSizeX + 0 + BlockNoX, DefArrowSizeY + DefBlockSizeY + BlockNoY)}
                                 objPath.AddPolygon(myPoints)

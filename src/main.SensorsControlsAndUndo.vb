@@ -37,7 +37,7 @@ Partial Public Class main
             sSensor(4) = "00"
 
             Select Case sBODY_TYPE
-                Case "0", "3", "4"
+                Case BODY_TYPE_MINI, BODY_TYPE_RACER, BODY_TYPE_RACERA
                     sVal = sdata.Substring(10, 1)
                     ' Each sensor is two characters. A leading ":" stands for ten and a leading
                     ' "0" is dropped, so ":0" shows 100, "07" shows 7 and "45" shows 45.
@@ -61,7 +61,7 @@ Partial Public Class main
                     sSensor(0) = sVal & sdata.Substring(17, 1)
                     sDispVal = sDispVal & My.Resources.Resources.String_RightEnd.ToString() & "=" & sSensor(0) & "% "
 
-                Case "1", "2"
+                Case BODY_TYPE_MC, BODY_TYPE_OMNI
                     sVal = sdata.Substring(2, 1)
                     If sVal = ":" Then sVal = "10"
                     If sVal = "0" Then sVal = ""
@@ -168,17 +168,17 @@ Partial Public Class main
         ' Indexes 0-5 map to the same body type digit; any other index leaves sBODY_TYPE
         ' unchanged.
         If ComboBoxType.SelectedIndex = 0 Then
-            sBODY_TYPE = "0"
+            sBODY_TYPE = BODY_TYPE_MINI
         ElseIf ComboBoxType.SelectedIndex = 1 Then
-            sBODY_TYPE = "1"
+            sBODY_TYPE = BODY_TYPE_MC
         ElseIf ComboBoxType.SelectedIndex = 2 Then
-            sBODY_TYPE = "2"
+            sBODY_TYPE = BODY_TYPE_OMNI
         ElseIf ComboBoxType.SelectedIndex = 3 Then
-            sBODY_TYPE = "3"
+            sBODY_TYPE = BODY_TYPE_RACER
         ElseIf ComboBoxType.SelectedIndex = 4 Then
-            sBODY_TYPE = "4"
+            sBODY_TYPE = BODY_TYPE_RACERA
         ElseIf ComboBoxType.SelectedIndex = 5 Then
-            sBODY_TYPE = "5"
+            sBODY_TYPE = BODY_TYPE_RACERF
         End If
         ' Scroll bars and canvas go back to the origin before main_Activated runs again for the
         ' new body type.
@@ -450,7 +450,7 @@ Partial Public Class main
         ' Builds a 1x1 clipboard from the button's Tag. Direction codes are 0 right, 1 down, 2
         ' left, 3 up; body type 5 starts with Yes down and No right, the others with Yes right and
         ' No down.
-        If sBODY_TYPE <> "5" Then
+        If sBODY_TYPE <> BODY_TYPE_RACERF Then
             iClipType(0, 0) = CInt(CType(sender, Button).Tag)
             iClipYes(0, 0) = 0
             iClipNo(0, 0) = 1

@@ -63,14 +63,14 @@ Public Class motor
         ' other bits. The other listed types store the plain power. Any other value matches no
         ' case, so the controls are not set here.
         Select Case sBODY_TYPE
-            Case "0", "1", "3", "4", "5"
+            Case BODY_TYPE_MINI, BODY_TYPE_MC, BODY_TYPE_RACER, BODY_TYPE_RACERA, BODY_TYPE_RACERF
                 CheckBox1.Visible = False
                 CheckBox2.Visible = False
                 ' Setting Text raises TextChanged, which re-derives iSubData1 from the text. For
                 ' type "2" the flag bit set just above is kept.
                 TextBox_PWM_L.Text = iSubData1
                 TextBox_PWM_R.Text = iSubData2
-            Case "2"
+            Case BODY_TYPE_OMNI
                 CheckBox1.Visible = True
                 CheckBox2.Visible = True
 
@@ -287,7 +287,7 @@ Public Class motor
         End Try
 
         Select Case sBODY_TYPE
-            Case "0", "1", "3", "4", "5"
+            Case BODY_TYPE_MINI, BODY_TYPE_MC, BODY_TYPE_RACER, BODY_TYPE_RACERA, BODY_TYPE_RACERF
                 pwm_L = pwm_L + data
                 If pwm_L > 100 Then
                     pwm_L = 100
@@ -300,7 +300,7 @@ Public Class motor
                 End If
                 iSubData1 = pwm_L
 
-            Case "2"
+            Case BODY_TYPE_OMNI
                 ' On body type "2" bit 0 belongs to the check box, so each step is 2. For example,
                 ' text "7" plus one step gives 9, which is masked to 8.
                 pwm_L = pwm_L + data * 2
@@ -336,7 +336,7 @@ Public Class motor
         End Try
 
         Select Case sBODY_TYPE
-            Case "0", "1", "3", "4", "5"
+            Case BODY_TYPE_MINI, BODY_TYPE_MC, BODY_TYPE_RACER, BODY_TYPE_RACERA, BODY_TYPE_RACERF
                 pwm_R = pwm_R + data
                 If pwm_R > 100 Then
                     pwm_R = 100
@@ -349,7 +349,7 @@ Public Class motor
                 End If
                 iSubData2 = pwm_R
 
-            Case "2"
+            Case BODY_TYPE_OMNI
                 pwm_R = pwm_R + data * 2
                 pwm_R = pwm_R And (&HFFFFFFFE)
                 If pwm_R > 100 Then

@@ -44,9 +44,9 @@ Public Class sensor
             If ComboYes.Focused Then
                 'Если CPU то сдвиг фокуса на следующий флаг
                 Select Case sBODY_TYPE
-                    Case "0", "3", "4", "5"
+                    Case BODY_TYPE_MINI, BODY_TYPE_RACER, BODY_TYPE_RACERA, BODY_TYPE_RACERF
                         checkBoxMask(3).Focus()
-                    Case "1", "2"
+                    Case BODY_TYPE_MC, BODY_TYPE_OMNI
                         checkBoxMask(7).Focus()
                 End Select
             End If
@@ -71,9 +71,9 @@ Public Class sensor
             If ComboYes.Focused Then
                 'Если CPU то сдвиг фокуса на следующий флаг
                 Select Case sBODY_TYPE
-                    Case "0", "3", "4", "5"
+                    Case BODY_TYPE_MINI, BODY_TYPE_RACER, BODY_TYPE_RACERA, BODY_TYPE_RACERF
                         checkBoxMask(3).Focus()
-                    Case "1", "2"
+                    Case BODY_TYPE_MC, BODY_TYPE_OMNI
                         checkBoxMask(7).Focus()
                 End Select
             End If
@@ -150,7 +150,7 @@ Public Class sensor
         Me.Text = "X=" & CStr(iX) & " Y=" & CStr(iY)
         'Подавление нефункциональных масок
         Select Case sBODY_TYPE
-            Case "0", "3", "4", "5"
+            Case BODY_TYPE_MINI, BODY_TYPE_RACER, BODY_TYPE_RACERA, BODY_TYPE_RACERF
                 checkBoxMask(7).Visible = False
                 checkBoxMask(6).Visible = False
                 checkBoxMask(5).Visible = False
@@ -159,7 +159,7 @@ Public Class sensor
                 checkBoxComp(6).Visible = False
                 checkBoxComp(5).Visible = False
                 checkBoxComp(4).Visible = False
-            Case "1", "2"
+            Case BODY_TYPE_MC, BODY_TYPE_OMNI
                 checkBoxMask(7).Visible = True
                 checkBoxMask(6).Visible = True
                 checkBoxMask(5).Visible = True
@@ -194,9 +194,9 @@ Public Class sensor
         ComboYes.SelectedIndex = iSubYes
         ComboNo.SelectedIndex = iSubNo
         Select Case sBODY_TYPE
-            Case "0", "3", "4", "5"
+            Case BODY_TYPE_MINI, BODY_TYPE_RACER, BODY_TYPE_RACERA, BODY_TYPE_RACERF
                 checkBoxMask(3).Focus()
-            Case "1", "2"
+            Case BODY_TYPE_MC, BODY_TYPE_OMNI
                 checkBoxMask(7).Focus()
         End Select
 

@@ -181,14 +181,14 @@ Public Class servo
         End Try
         data1 = data1 + data
         Select Case sBODY_TYPE
-            Case CStr(0), CStr(1), CStr(2)
+            Case BODY_TYPE_MINI, BODY_TYPE_MC, BODY_TYPE_OMNI
                 If data1 > 90 Then
                     data1 = 90
                 End If
                 If data1 < -90 Then
                     data1 = -90
                 End If
-            Case CStr(3), CStr(4)
+            Case BODY_TYPE_RACER, BODY_TYPE_RACERA
                 If data1 > 45 Then
                     data1 = 45
                 End If
