@@ -355,10 +355,9 @@ Partial Public Class main
                 Dim app As System.Diagnostics.ProcessStartInfo = New System.Diagnostics.ProcessStartInfo("WScript.exe")
                 '管理者に対応(Win7～)
                 app.Arguments = """" & My.Application.Info.DirectoryPath & "\uac_run.vbs" & """" & " " & """" & My.Application.Info.DirectoryPath & "\autoInputKey.vbs" & """"
-                Dim p As New System.Diagnostics.Process
                 ' Process.Start does not wait, so the form is shown while the installer script is
                 ' still running.
-                p = System.Diagnostics.Process.Start(app)
+                System.Diagnostics.Process.Start(app)
             Else
                 ' Close is needed only in this branch, because reg is Nothing when the key is
                 ' missing.
