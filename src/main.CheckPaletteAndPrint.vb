@@ -614,7 +614,9 @@ Partial Public Class main
 				Dim answer As Integer
 				answer = MsgBoxResult.Yes
 				' ドロップ地点が範囲外か判定
-				If Button.Left + e.X < Picture2.Left Or Picture2.Left + Picture2.Width < Button.Left + e.X Or Button.Top + e.Y < Picture2.Top Or Picture2.Top + Picture2.Height < Button.Top + e.Y Then
+				' The point is where the last handled MouseMove saw the pointer, as for iX and iY:
+				' Mono's X11 driver hands a release left of the button e.Y = -1.
+				If Button.Left + iOldX < Picture2.Left Or Picture2.Left + Picture2.Width < Button.Left + iOldX Or Button.Top + iOldY < Picture2.Top Or Picture2.Top + Picture2.Height < Button.Top + iOldY Then
 					answer = MsgBoxResult.No
 				End If
 				' iX and iY come from the last MouseMove that got past the 5-pixel filter, not

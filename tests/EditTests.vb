@@ -46,16 +46,16 @@ Public Class EditTests
         Mouse(f.Picture1, "Up", MouseButtons.Left, Cell(x2), Cell(y2))
     End Sub
 
-    ''' <summary>Drags palette button b to a point of the form (formX, formY) and lets go.</summary>
-    Private Shared Sub DragPalette(ByVal b As Button, ByVal formX As Integer, ByVal formY As Integer)
+    ''' <summary>Drags palette button b to a point of the form (formX, formY) and lets go; monoUp releases with Y = -1, as Mono's X11 driver hands a release left of b.</summary>
+    Private Shared Sub DragPalette(ByVal b As Button, ByVal formX As Integer, ByVal formY As Integer, Optional ByVal monoUp As Boolean = False)
         Mouse(b, "Down", MouseButtons.Left, 10, 10)
         Mouse(b, "Move", MouseButtons.Left, 30, 30)
         Mouse(b, "Move", MouseButtons.Left, formX - b.Left, formY - b.Top)
-        Mouse(b, "Up", MouseButtons.Left, formX - b.Left, formY - b.Top)
+        Mouse(b, "Up", MouseButtons.Left, formX - b.Left, If(monoUp, -1, formY - b.Top))
     End Sub
 
-    Private Shared Sub DragPalette(ByVal f As main, ByVal b As Button, ByVal cx As Integer, ByVal cy As Integer)
-        DragPalette(b, f.Picture2.Left + f.Picture1.Left + Cell(cx), f.Picture2.Top + f.Picture1.Top + Cell(cy))
+    Private Shared Sub DragPalette(ByVal f As main, ByVal b As Button, ByVal cx As Integer, ByVal cy As Integer, Optional ByVal monoUp As Boolean = False)
+        DragPalette(b, f.Picture2.Left + f.Picture1.Left + Cell(cx), f.Picture2.Top + f.Picture1.Top + Cell(cy), monoUp)
     End Sub
 
     ''' <summary>Lays the block of palette button b on cell (cx, cy) by selecting the cell and clicking the button.</summary>
@@ -87,9 +87,11 @@ Public Class EditTests
 
     <Fact>
     Sub PaletteDragLaysBlockWithDefaultExits()
-        Dim laid As String = Nothing, asked As String = Nothing, kept As String = Nothing, outside As String = Nothing
+        Dim laid As String = Nothing, asked As String = Nothing, kept As String = Nothing, outside As String = Nothing, upLeft As String = Nothing
         Ui.Run(Sub()
                    Dim f As main = Start()
+                   DragPalette(f, f.Button7, 0, 2, True)
+                   upLeft = Cells(0, 2)
                    Click(f, 0, 0)
                    DragPalette(f, f.Button5, 2, 1)
                    laid = Cells(2, 1)
@@ -100,6 +102,7 @@ Public Class EditTests
                    outside = Cells()
                    CloseDiscarding(f)
                End Sub)
+        Assert.Equal("6/0/1 sel 0,2", upLeft)
         Assert.Equal("5/0/1 sel 2,1", laid)
         Assert.Equal(Res.GetString("String2"), asked)
         Assert.Equal("5/0/1 sel 2,1", kept)
